@@ -311,7 +311,7 @@ Public Class KwsRnak
             Dim html1 As String = BaseFun.GetHttpPage(info, "gb2312")
             Dim s1 As Object = Split(html1, " class=""ff"" ")
             For i = 1 To UBound(s1)
-                If InStr(s1(i), vUrl) = 0 Then
+                If InStr(s1(i), vUrl) <> 0 Then
                     temp1 = BaseFun.GetMemo(s1(i), "href=""", """")
                     If InStr(LCase(temp1), "http://") Then
                         temp1 = Replace(LCase(temp1), "http://", "")
@@ -504,7 +504,7 @@ Public Class KwsRnak
             Dim s1 As Object = Split(html1, "<a href=""http")
             For i = 1 To UBound(s1)
                 If InStr(s1(i), vUrl) Then
-                    temp1 = BaseFun.GetMemo(s1(i), "href=""", """")
+                    temp1 = BaseFun.GetMemo(s1(i), "://", """")
                     If InStr(LCase(temp1), "http://") Then
                         temp1 = Replace(LCase(temp1), "http://", "")
                     End If
