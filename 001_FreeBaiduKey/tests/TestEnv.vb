@@ -52,6 +52,25 @@ Module TestEnv
         reader.Close()
     End Function
 
+    ''' <summary>
+    ''' Runs action while a timer closes each modal box it opens (MsgBox, InputBox), and gives the
+    ''' number closed.
+    ''' </summary>
+    Public Function Answering(ByVal action As Action) As Integer
+        Dim closed As Integer = 0
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToArray()
+                                   f.Close()
+                                   closed += 1
+                               Next
+                           End Sub
+        t.Start()
+        action()
+        t.Dispose()
+        Return closed
+    End Function
+
     ''' <summary>The texts of a list's rows, each with its cells joined by "|".</summary>
     Public Function Rows(ByVal lstview As ListView) As String()
         Return lstview.Items.Cast(Of ListViewItem).Select(Function(r) String.Join("|", r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text))).ToArray()
