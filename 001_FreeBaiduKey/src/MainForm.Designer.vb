@@ -267,6 +267,7 @@ Partial Class MainForm
         '
         'Label1
         '
+        Me.Label1.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(6, 14)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(54, 12)
@@ -290,6 +291,7 @@ Partial Class MainForm
         '
         'LinkLabel1
         '
+        Me.LinkLabel1.AutoSize = True
         Me.LinkLabel1.Location = New System.Drawing.Point(670, 14)
         Me.LinkLabel1.Name = "LinkLabel1"
         Me.LinkLabel1.Size = New System.Drawing.Size(96, 12)
@@ -298,6 +300,7 @@ Partial Class MainForm
         '
         'LinkLabel2
         '
+        Me.LinkLabel2.AutoSize = True
         Me.LinkLabel2.Location = New System.Drawing.Point(782, 14)
         Me.LinkLabel2.Name = "LinkLabel2"
         Me.LinkLabel2.Size = New System.Drawing.Size(84, 12)
@@ -594,6 +597,7 @@ Partial Class MainForm
         '
         'Label2
         '
+        Me.Label2.AutoSize = True
         Me.Label2.Location = New System.Drawing.Point(12, 101)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(120, 12)
@@ -609,6 +613,7 @@ Partial Class MainForm
         '
         'Label3
         '
+        Me.Label3.AutoSize = True
         Me.Label3.Location = New System.Drawing.Point(218, 101)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(66, 12)
@@ -617,6 +622,7 @@ Partial Class MainForm
         '
         'Label4
         '
+        Me.Label4.AutoSize = True
         Me.Label4.Location = New System.Drawing.Point(12, 127)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(60, 12)
@@ -634,6 +640,7 @@ Partial Class MainForm
         '
         'Label5
         '
+        Me.Label5.AutoSize = True
         Me.Label5.Location = New System.Drawing.Point(186, 127)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(60, 12)
@@ -657,6 +664,7 @@ Partial Class MainForm
         '
         'Label6
         '
+        Me.Label6.AutoSize = True
         Me.Label6.Location = New System.Drawing.Point(214, 198)
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(96, 12)
@@ -926,6 +934,7 @@ Partial Class MainForm
         '
         'Label7
         '
+        Me.Label7.AutoSize = True
         Me.Label7.Location = New System.Drawing.Point(6, 8)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(96, 12)
@@ -951,6 +960,7 @@ Partial Class MainForm
         '
         'LinkLabel3
         '
+        Me.LinkLabel3.AutoSize = True
         Me.LinkLabel3.Location = New System.Drawing.Point(104, 537)
         Me.LinkLabel3.Name = "LinkLabel3"
         Me.LinkLabel3.Size = New System.Drawing.Size(96, 12)
@@ -1202,6 +1212,7 @@ Partial Class MainForm
         '
         'Label8
         '
+        Me.Label8.AutoSize = True
         Me.Label8.Location = New System.Drawing.Point(6, 14)
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(60, 12)
@@ -1353,6 +1364,7 @@ Partial Class MainForm
         '
         'Label9
         '
+        Me.Label9.AutoSize = True
         Me.Label9.Location = New System.Drawing.Point(6, 12)
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(48, 12)
@@ -1403,6 +1415,7 @@ Partial Class MainForm
         '
         'Label10
         '
+        Me.Label10.AutoSize = True
         Me.Label10.Location = New System.Drawing.Point(296, 12)
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(60, 12)
@@ -1495,8 +1508,7 @@ Partial Class MainForm
         '
         'MainForm
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(900, 620)
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.StatusStrip1)
