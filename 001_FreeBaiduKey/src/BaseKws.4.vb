@@ -148,6 +148,7 @@ Partial Module BaseKws
                 ' and parent. They are re-added below in the same column order.
                 For ii = 0 To 4
                     MainForm.ListView22.Items(myi).SubItems.RemoveAt(2)
+                    MainForm.ListView23.Items(myi).SubItems.RemoveAt(2)
                 Next
                 If MainForm.CheckBox20.Checked = True Then
                     System.Windows.Forms.Application.DoEvents()

@@ -54,6 +54,7 @@ ZZZ:
                         For j As Integer = 0 To UBound(tmp)
                             If InStr(MainForm.ListView22.Items(i).Text, CStr(tmp(j))) > 0 Then
                                 str = str & "," & CStr(i)
+                                Exit For
                             End If
                         Next
                     Next

@@ -60,6 +60,7 @@ Stepa:
                         For j = 0 To UBound(splitUp)
                             If InStr(MainForm.ListView33.Items(i).Text, splitUp(j)) > 0 Then
                                 x = x & "," & i
+                                Exit For
                             End If
                         Next
                     Next

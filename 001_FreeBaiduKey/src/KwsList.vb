@@ -26,13 +26,13 @@ Public Class KwsList
         Dim keyword As String
         Dim btemp() As String
         Dim TempNumber As String
-        ' Pieces may be empty or carry stray line-break characters, so lookups use trimmed text
-        ' and blank pieces are skipped.
+        ' Pieces may be empty or carry stray line-break characters, so each piece is trimmed and
+        ' lowercased, and blank pieces are skipped.
         btemp = inputText.Split(vbCrLf)
 
         For i = 0 To UBound(btemp)
             Application.DoEvents()
-            keyword = btemp(i)
+            keyword = btemp(i).Trim.ToLower
             If keyword.Trim <> "" Then
                 Select Case TextBox2.Text.Trim
                     Case "1"

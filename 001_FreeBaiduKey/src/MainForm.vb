@@ -64,4 +64,77 @@ Public Class MainForm
 
         txtkw.Text = "1"
     End Sub
+
+    ''' <summary>
+    ''' 刷新数据库 toggle, like GetMultiKws: starts RefreshDb, or asks it to stop; RefreshDb gives
+    ''' back the caption and re-enables GroupBox19 and Button63.
+    ''' </summary>
+    Private Sub Button64_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button64.Click
+        If Button64.Text = "刷新数据库" Then
+            isdoing = True
+            status1.Text = "进行中..."
+            Button64.Text = "暂停刷新"
+            GroupBox19.Enabled = False
+            Button63.Enabled = False
+            RefreshDb()
+        Else
+            isdoing = False
+            Button64.Text = "正在停止"
+            Button64.Enabled = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 更新数据库 toggle, like GetMultiKws: starts UpdateDb, or asks it to stop; UpdateDb gives back
+    ''' the caption and re-enables GroupBox19 and Button64.
+    ''' </summary>
+    Private Sub Button63_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button63.Click
+        If Button63.Text = "更新数据库" Then
+            isdoing = True
+            status1.Text = "进行中..."
+            Button63.Text = "暂停更新"
+            GroupBox19.Enabled = False
+            Button64.Enabled = False
+            UpdateDb()
+        Else
+            isdoing = False
+            Button63.Text = "正在停止"
+            Button63.Enabled = False
+        End If
+    End Sub
+
+    ''' <summary>添加关键词 of the database tab: KwsList in mode "3".</summary>
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        KwsList.TextBox2.Text = "3"
+        KwsList.Show()
+    End Sub
+
+    ''' <summary>筛选 of the database tab.</summary>
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+        Filter3()
+    End Sub
+
+    ''' <summary>
+    ''' 查询: ListView33 gets the keywords rows whose parentkeys is TextBox40's text, in ListView22's
+    ''' columns, the score computed as RefreshDb computes it.
+    ''' </summary>
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        ListView33.Items.Clear()
+        If myConn.State = ConnectionState.Closed Then myConn.Open()
+        Dim cmd As New OleDbCommand("select keys,parentkeys,baidunum,monthrank,dayrank,adddate from keywords where parentkeys = ?", myConn)
+        cmd.Parameters.AddWithValue("@parentkeys", TextBox40.Text)
+        Dim myreader As OleDbDataReader = cmd.ExecuteReader()
+        While myreader.Read()
+            Dim zs As String = "0"
+            If myreader(3) <> "0" And myreader(3) <> "-" And myreader(2) <> "0" And myreader(2) <> "-" Then zs = GetSeoZs(CLng(myreader(3)) / CLng(myreader(2)) * 10000)
+            ListView33.Items.Add(New ListViewItem(New String() {myreader(0), myreader(1), myreader(2), myreader(3), myreader(4), zs, myreader(5)}))
+        End While
+        myreader.Close()
+        cmd.Dispose()
+    End Sub
+
+    ''' <summary>筛选 of the query tab.</summary>
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+        Filter4()
+    End Sub
 End Class
