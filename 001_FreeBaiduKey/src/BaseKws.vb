@@ -606,9 +606,10 @@ Partial Module BaseKws
             Else
                 ' A row already stamped today is left unchanged; only older rows are updated and
                 ' re-dated.
+                reader.Read()
                 If DateDiff("d", reader("adddate"), DateTime.Today) = 0 Then
                 Else
-                    sql = "update keywords set parentkeys = ?,daynum = ?,monthnum = ?,baidunum = ?,adddate = '" & Replace(DateTime.Today, "/", "-") & "' where keys = ?"
+                    sql = "update keywords set parentkeys = ?,dayrank = ?,monthrank = ?,baidunum = ?,adddate = '" & Replace(DateTime.Today, "/", "-") & "' where keys = ?"
                     reader.Close()
                     cmd.CommandText = sql
                     cmd.Parameters.Clear()

@@ -137,4 +137,95 @@ Public Class MainForm
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         Filter4()
     End Sub
+
+    ''' <summary>
+    ''' 开始挖掘 / 暂停挖掘 of the mining tab, like GetMultiKws: mines from the seed of TextBox1
+    ''' (the lists are cleared when the seed changed), or asks the running loop to stop.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim kws As String = TextBox1.Text.Trim.ToLower
+        If Button1.Text = "开始挖掘" Then
+            status1.Text = "进行中..."
+            Button1.Text = "暂停挖掘"
+            isdoing = True
+            status2.Text = "当前挖掘关键词：" & kws
+            status3.Text = "最新获取关键词：" & kws
+            statuspg.Maximum = 1
+            statuspg.Value = 1
+            status4.Text = "1/1"
+            GroupBox4.Enabled = False
+            If kws <> oldkw(0) Then
+                oldkw(0) = kws
+                ListView1.Items.Clear()
+                ListView2.Items.Clear()
+            End If
+            GetRelatedKws(kws, ListView1, ListView2, 0)
+            GetRelatedMore(ListView1, ListView2)
+        Else
+            isdoing = False
+            Button1.Text = "正在停止"
+            Button1.Enabled = False
+        End If
+    End Sub
+
+    ''' <summary>筛选 of the mining tab.</summary>
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Filter1()
+    End Sub
+
+    ''' <summary>添加关键词 of the batch tab: KwsList in mode "1".</summary>
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        KwsList.TextBox2.Text = "1"
+        KwsList.Show()
+    End Sub
+
+    ''' <summary>开始挖掘 toggle of the batch tab.</summary>
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
+        GetMultiKws()
+    End Sub
+
+    ''' <summary>
+    ''' Sorts ListView4 by the clicked column; the next start restores the order (ResetListview4).
+    ''' </summary>
+    Private Sub ListView4_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView4.ColumnClick
+        ListView4.ListViewItemSorter = New ListViewSorter(e.Column)
+        listviewsort(1) = True
+    End Sub
+
+    ''' <summary>添加关键词 of the plan tab: KwsList in mode "2".</summary>
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        KwsList.TextBox2.Text = "2"
+        KwsList.Show()
+    End Sub
+
+    ''' <summary>
+    ''' 开始挖掘 / 暂停挖掘 of the plan tab: each ListView7 row not tagged "ok" gets its cells when it
+    ''' has none and is expanded; a second click asks the loop to stop.
+    ''' </summary>
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        If Button5.Text = "开始挖掘" Then
+            status1.Text = "进行中..."
+            Button5.Text = "暂停挖掘"
+            isdoing = True
+            For i As Integer = 0 To ListView7.Items.Count - 1
+                If Not isdoing Then Exit For
+                If ListView7.Items(i).Tag <> "ok" Then
+                    If ListView7.Items(i).SubItems.Count = 1 Then AddIndex2(ListView7.Items(i).Text, ListView7, ListView6, i)
+                    GetRelatedKws(ListView7.Items(i).Text, ListView7, ListView6, 2)
+                End If
+            Next
+            status1.Text = If(isdoing, "已完成", "已暂停")
+            Button5.Text = "开始挖掘"
+            Button5.Enabled = True
+        Else
+            isdoing = False
+            Button5.Text = "正在停止"
+            Button5.Enabled = False
+        End If
+    End Sub
+
+    ''' <summary>筛选 of the plan tab.</summary>
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Filter2()
+    End Sub
 End Class
