@@ -28,7 +28,7 @@ Public Class KwsList
         Dim TempNumber As String
         ' Pieces may be empty or carry stray line-break characters, so each piece is trimmed and
         ' lowercased, and blank pieces are skipped.
-        btemp = inputText.Split(vbCrLf)
+        btemp = inputText.Split(vbLf)
 
         For i = 0 To UBound(btemp)
             Application.DoEvents()

@@ -228,4 +228,13 @@ Public Class MainForm
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Filter2()
     End Sub
+
+    ''' <summary>
+    ''' Sorts ListView22 by the clicked column; the next refresh or update restores the order
+    ''' (ResetListview22).
+    ''' </summary>
+    Private Sub ListView22_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView22.ColumnClick
+        ListView22.ListViewItemSorter = New ListViewSorter(e.Column)
+        listviewsort(3) = True
+    End Sub
 End Class

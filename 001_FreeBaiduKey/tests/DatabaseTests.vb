@@ -19,17 +19,17 @@ Public Class DatabaseTests
         f.TabControl1.SelectedIndex = 4
         Dim k = FreeBaiduKey.My.MyProject.Forms.KwsList
         f.Button7.PerformClick()
-        k.TextBox1.Text = "红茶" & vbCrLf & "Black Tea"
-        Assert.Equal(2, Answering(Sub() k.Button1.PerformClick())) ' one message a line
+        k.TextBox1.Text = "红茶" & vbCrLf & "Black Tea" & vbLf & "乌龙茶" ' lines as Windows and Mono give them
+        Assert.Equal(3, Answering(Sub() k.Button1.PerformClick())) ' one message a line
         Assert.False(k.Visible)
         ' The refresh skips the keywords already listed...
         f.Button64.PerformClick()
-        Assert.Equal({"红茶|红茶|-|-|-|-|" & Today, "black tea|black tea|-|-|-|-|" & Today}, Rows(f.ListView22))
+        Assert.Equal({"红茶|红茶|-|-|-|-|" & Today, "black tea|black tea|-|-|-|-|" & Today, "乌龙茶|乌龙茶|-|-|-|-|" & Today}, Rows(f.ListView22))
         ' ...and fills an empty list from the database, newest first, score 0 for "-".
         f.ListView22.Items.Clear()
         f.ListView23.Items.Clear()
         f.Button64.PerformClick()
-        Assert.Equal({"black tea|black tea|-|-|-|0|" & Today, "红茶|红茶|-|-|-|0|" & Today}, Rows(f.ListView22))
+        Assert.Equal({"乌龙茶|乌龙茶|-|-|-|0|" & Today, "black tea|black tea|-|-|-|0|" & Today, "红茶|红茶|-|-|-|0|" & Today}, Rows(f.ListView22))
         Assert.Equal({"刷新数据库", "已完成"}, {f.Button64.Text, f.status1.Text})
         Assert.True(f.GroupBox19.Enabled And f.Button63.Enabled)
     End Sub
@@ -78,6 +78,27 @@ Public Class DatabaseTests
         f.Button63.PerformClick()
         Assert.Equal({"乌龙茶|茶|-|-|-|0|2020-1-1", "红茶|茶|5,000|5000|6000|10000|" & Today}, Rows(f.ListView22))
         Assert.Equal("-", Sql("select baidunum from keywords where keys = '乌龙茶'"))
+    End Sub
+
+    <Fact>
+    Public Sub AColumnClickSortsByNumberAndTheNextUpdateOrRefreshRestoresTheOrder()
+        Dim f = StartProgram()
+        f.TabControl1.SelectedIndex = 4
+        FreeBaiduKey.setting_setse = 0
+        Seed("红茶|茶|-|-|-", "绿茶|茶|-|-|-", "乌龙茶|茶|-|-|-")
+        f.Button64.PerformClick()
+        Dim click = Sub(c As Integer) GetType(ListView).GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ListView22, {New ColumnClickEventArgs(c)})
+        click(0)
+        f.CheckBox20.Checked = True
+        f.CheckBox21.Checked = True
+        f.Button63.PerformClick()
+        ' 4, 14 and 5 titles hold 乌龙茶, 绿茶, 红茶: months 4000, 14000, 5000, in number order.
+        click(3)
+        Assert.Equal("乌龙茶,红茶,绿茶", Names(f.ListView22))
+        Assert.True(FreeBaiduKey.listviewsort(3))
+        f.Button64.PerformClick()
+        Assert.Equal({"乌龙茶|茶|4,000|4000|4800|10000|" & Today, "绿茶|茶|14,000|14000|16800|10000|" & Today, "红茶|茶|5,000|5000|6000|10000|" & Today}, Rows(f.ListView22))
+        Assert.False(FreeBaiduKey.listviewsort(3))
     End Sub
 
     ''' <summary>
