@@ -37,23 +37,9 @@ Public Class MainForm
             ListView3.Items(ListView3.Items.Count - 1).Checked = True
         End While
         myreader.Close()
-
-        cmd.CommandText = "select id, txt from kws where stat = 0"
-        myreader = cmd.ExecuteReader()
-        While myreader.Read()
-            wzsids.Add(CLng(myreader("id")))
-            ComboBox8.Items.Add(myreader("txt").ToString)
-        End While
-        myreader.Close()
-
-        cmd.CommandText = "select id, txt from kws where stat = 1"
-        myreader = cmd.ExecuteReader()
-        While myreader.Read()
-            kwsids.Add(CLng(myreader("id")))
-            ComboBox9.Items.Add(myreader("txt").ToString)
-        End While
-        myreader.Close()
         cmd.Dispose()
+        LoadGroups(0)
+        LoadGroups(1)
 
         For Each cbo As ComboBox In New ComboBox() {ComboBox1, ComboBox3, ComboBox4, ComboBox5, ComboBox6, ComboBox7, _
                 ComboBox8, ComboBox9, ComboBox12, ComboBox13, ComboBox14, ComboBox15, ComboBox16, _
@@ -236,5 +222,118 @@ Public Class MainForm
     Private Sub ListView22_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView22.ColumnClick
         ListView22.ListViewItemSorter = New ListViewSorter(e.Column)
         listviewsort(3) = True
+    End Sub
+
+    ''' <summary>
+    ''' Fills the group combo box of stat from table kws: 0 the site groups (ComboBox8, wzsids), 1
+    ''' the keyword groups (ComboBox9, kwsids).
+    ''' </summary>
+    Private Sub LoadGroups(ByVal stat As Integer)
+        Dim cbo As ComboBox = If(stat = 0, ComboBox8, ComboBox9)
+        Dim ids As List(Of Long) = If(stat = 0, wzsids, kwsids)
+        ids.Clear()
+        cbo.Items.Clear()
+        Dim cmd As New OleDbCommand("select id, txt from kws where stat = ?", myConn)
+        cmd.Parameters.AddWithValue("@stat", stat)
+        Dim myreader As OleDbDataReader = cmd.ExecuteReader()
+        While myreader.Read()
+            ids.Add(CLng(myreader("id")))
+            cbo.Items.Add(myreader("txt").ToString)
+        End While
+        myreader.Close()
+        cmd.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' 开始分析 / 暂停分析 toggle, shaped like GetMultiKws: start lists each new line of txtdbkw in
+    ''' ListView19 and lets Duibi score the rows not yet done; a second click only clears isdoing,
+    ''' and Duibi re-enables the button when it stops.
+    ''' </summary>
+    Private Sub Button46_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button46.Click
+        If Button46.Text = "开始分析" Then
+            For Each kw As String In txtdbkw.Lines
+                If kw.Trim <> "" And Not CheckInListview(kw.Trim, ListView19) Then ListView19.Items.Add(kw.Trim)
+            Next
+            isdoing = True
+            status1.Text = "进行中..."
+            Button46.Text = "暂停分析"
+            statuspg.Minimum = 0
+            statuspg.Maximum = ListView19.Items.Count
+            Duibi(txtdbkw.Text)
+        Else
+            isdoing = False
+            Button46.Text = "正在停止"
+            Button46.Enabled = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 添加网址 (Button11) / 添加关键词 (Button12): the text of TextBox41 / TextBox42 goes into
+    ''' ListView15 / ListView16, checked, unless it is blank or listed already.
+    ''' </summary>
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click, Button12.Click
+        Dim txt As String = If(sender Is Button11, TextBox41, TextBox42).Text.Trim
+        Dim lstview As ListView = If(sender Is Button11, ListView15, ListView16)
+        If txt <> "" And Not CheckInListview(txt, lstview) Then lstview.Items.Add(txt).Checked = True
+    End Sub
+
+    ''' <summary>
+    ''' 保存网址组 (Button14, stat 0) / 保存关键词组 (Button15, stat 1): asks a name; one that chksite /
+    ''' chkkws finds empty or taken is refused, else the list is saved into kws, its texts joined
+    ''' with "#", and the combo box is filled again.
+    ''' </summary>
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click, Button15.Click
+        Dim stat As Integer = If(sender Is Button14, 0, 1)
+        Dim name As String = InputBox("请输入组名：", "提示")
+        If If(stat = 0, chksite(name), chkkws(name)) Then MsgBox("组名为空或已存在！", vbInformation, "提示") : Exit Sub
+        Dim cmd As New OleDbCommand("insert into kws (txt, subtxt, stat) values (?, ?, ?)", myConn)
+        cmd.Parameters.AddWithValue("@txt", Trim(name))
+        cmd.Parameters.AddWithValue("@subtxt", String.Join("#", If(stat = 0, ListView15, ListView16).Items.Cast(Of ListViewItem).Select(Function(r) r.Text)))
+        cmd.Parameters.AddWithValue("@stat", stat)
+        cmd.ExecuteNonQuery()
+        cmd.Dispose()
+        LoadGroups(stat)
+    End Sub
+
+    Private Sub ComboBox8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox8.SelectedIndexChanged
+        If ComboBox8.SelectedIndex >= 0 Then chgwzs(wzsids(ComboBox8.SelectedIndex))
+    End Sub
+
+    Private Sub ComboBox9_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox9.SelectedIndexChanged
+        If ComboBox9.SelectedIndex >= 0 Then chgkws(kwsids(ComboBox9.SelectedIndex))
+    End Sub
+
+    ''' <summary>
+    ''' 查询排名: when CheckSave passes, the rank of every checked site for every checked keyword on
+    ''' each engine of keyrank_GetSes (first 5 pages), a row each in ListView8.
+    ''' </summary>
+    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
+        If CheckSave() <> 0 Then Exit Sub
+        For Each site As ListViewItem In ListView15.CheckedItems
+            For Each kw As ListViewItem In ListView16.CheckedItems
+                For Each se As String In keyrank_GetSes().Split(",").Skip(1)
+                    Dim r As New KeyRank.KwsRnak With {.Url = site.Text, .Keyword = kw.Text, .Maxnum = 5}
+                    Dim rank As Integer, url As String = ""
+                    Select Case se
+                        Case "百度" : rank = r.GetBaiduRank(0, 0) : url = r.BaiduUrlStr
+                        Case "谷歌" : rank = r.GetGoogleRank(0, 0) : url = r.GoogleUrlStr
+                        Case "雅虎" : rank = r.GetYahooRank(0, 0) : url = r.YahooUrlStr
+                        Case "搜狗" : rank = r.GetSogouRank(0, 0) : url = r.SogouUrlStr
+                        Case "搜搜" : rank = r.GetSoSoRank(0, 0) : url = r.SoSoUrlStr
+                        Case "有道" : rank = r.GetYoudaoRank(0, 0) : url = r.YoudaoUrlStr
+                        Case "必应" : rank = r.GetBingRank(0, 0) : url = r.BingUrlStr
+                    End Select
+                    ListView8.Items.Add(New ListViewItem(New String() {kw.Text, site.Text, se, rank, url}))
+                Next
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The help links: 什么是优化指数 (helpid 0), 什么是竞争指数 (1), 什么是搜索量 (2).
+    ''' </summary>
+    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked, LinkLabel3.LinkClicked, LinkLabel2.LinkClicked
+        Help.helpid = Array.IndexOf({LinkLabel1, LinkLabel3, LinkLabel2}, sender)
+        Help.ShowDialog()
     End Sub
 End Class
