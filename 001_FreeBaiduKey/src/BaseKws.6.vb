@@ -68,6 +68,7 @@ Recheck:
                     Next
             End Select
         End If
+        str = ""
         ' IsNumeric guards the threshold conversion. In the combo box, 0 keeps values greater than
         ' the threshold, 1 keeps values less than it, and 2 keeps equal values. With no selection,
         ' no rows are removed.

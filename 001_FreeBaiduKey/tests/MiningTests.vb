@@ -159,9 +159,7 @@ Public Class MiningTests
         c(1).Text = "1500"
         button.PerformClick()
         Assert.Equal({"绿茶|3,000", "乌龙茶|5,000", "绿茶蛋糕|-"}, Rows(lv))
-        ' Filter2 keeps the word stage's row list into the number stage, which removes those rows
-        ' again, so only Filter1's word filter is checked: keep 绿 or 红, then drop 蛋糕.
-        If n = 2 Then Return
+        ' Keep 绿 or 红, then drop 蛋糕.
         c(1).Text = "" : c(0).Text = "绿#红"
         button.PerformClick()
         Assert.Equal({"绿茶|3,000", "绿茶蛋糕|-"}, Rows(lv))
