@@ -4,25 +4,6 @@
 ''' </summary>
 Public Class RankTests
 
-    ''' <summary>
-    ''' Runs action while a timer answers each InputBox it opens with text (OK) and closes any other
-    ''' modal box; gives the number of other boxes closed.
-    ''' </summary>
-    Private Function Typing(ByVal text As String, ByVal action As Action) As Integer
-        Dim closed As Integer = 0
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToArray()
-                                   Dim box = f.Controls.OfType(Of TextBox).SingleOrDefault
-                                   If box Is Nothing Then f.Close() : closed += 1 Else box.Text = text : f.AcceptButton.PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        action()
-        t.Dispose()
-        Return closed
-    End Function
-
     ' 绿茶 is in 14 titles: count 14,000, month index 14000; Baidu's page 0 promotes three of them
     ' (lvcha, shop: 推广; greentea: baidu.php), and of its ten results three are home pages (lvcha,
     ' greentea, chaye) and six at most 3 days old: 0.3 + 0.3 + 0.6. 红茶 is in 5: two promoted
@@ -68,11 +49,11 @@ Public Class RankTests
             f.TextBox41.Text = site
             f.Button11.PerformClick()
         Next
-        Assert.Equal(0, Typing("茶网", AddressOf f.Button14.PerformClick))
-        Assert.Equal(1, Typing("茶网", AddressOf f.Button14.PerformClick))
+        Assert.Equal(0, Answering(AddressOf f.Button14.PerformClick, "茶网"))
+        Assert.Equal(1, Answering(AddressOf f.Button14.PerformClick, "茶网"))
         f.TextBox42.Text = "绿茶"
         f.Button12.PerformClick()
-        Assert.Equal(0, Typing("茶网", AddressOf f.Button15.PerformClick))
+        Assert.Equal(0, Answering(AddressOf f.Button15.PerformClick, "茶网"))
         Assert.Equal("www.chaye.example#www.lvcha.example", Sql("select subtxt from kws where txt = ? and stat = 0", "茶网"))
         Assert.Equal(2L, Sql("select count(*) from kws"))
         f.ListView15.Items.Clear()

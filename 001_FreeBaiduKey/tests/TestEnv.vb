@@ -53,16 +53,16 @@ Module TestEnv
     End Function
 
     ''' <summary>
-    ''' Runs action while a timer closes each modal box it opens (MsgBox, InputBox), and gives the
-    ''' number closed.
+    ''' Runs action while a timer closes each modal box it opens (MsgBox), or, given text, answers
+    ''' an InputBox with it (OK); gives the number closed.
     ''' </summary>
-    Public Function Answering(ByVal action As Action) As Integer
+    Public Function Answering(ByVal action As Action, Optional ByVal text As String = Nothing) As Integer
         Dim closed As Integer = 0
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToArray()
-                                   f.Close()
-                                   closed += 1
+                                   Dim box = f.Controls.OfType(Of TextBox).SingleOrDefault
+                                   If text IsNot Nothing And box IsNot Nothing Then box.Text = text : f.AcceptButton.PerformClick() Else f.Close() : closed += 1
                                Next
                            End Sub
         t.Start()
