@@ -44,10 +44,10 @@ Public Class DatabaseTests
         f.CheckBox20.Checked = True
         f.CheckBox21.Checked = True
         f.Button63.PerformClick()
-        ' 5 titles of pages.txt hold 红茶: count 5,000, month 5000, day 6000; score 5000/5000*10000.
-        Assert.Equal({"红茶|茶|5,000|5000|6000|10000|" & Today}, Rows(f.ListView22))
+        ' 5 titles of pages.txt hold 红茶: count 5,000,000, month 873, day 705; score 873/5000000*10000.
+        Assert.Equal({"红茶|茶|5,000,000|873|705|1.74|" & Today}, Rows(f.ListView22))
         Assert.Equal(Rows(f.ListView22), Rows(f.ListView23))
-        Assert.Equal("5,000|5000|6000|" & Today, Sql("select baidunum||'|'||monthrank||'|'||dayrank||'|'||adddate from keywords"))
+        Assert.Equal("5,000,000|873|705|" & Today, Sql("select baidunum||'|'||monthrank||'|'||dayrank||'|'||adddate from keywords"))
         Assert.Equal({"更新数据库", "已完成"}, {f.Button63.Text, f.status1.Text})
         Assert.True(f.GroupBox19.Enabled And f.Button64.Enabled)
     End Sub
@@ -76,7 +76,7 @@ Public Class DatabaseTests
         f.CheckBox21.Checked = True
         f.CheckBox22.Checked = True
         f.Button63.PerformClick()
-        Assert.Equal({"乌龙茶|茶|-|-|-|0|2020-1-1", "红茶|茶|5,000|5000|6000|10000|" & Today}, Rows(f.ListView22))
+        Assert.Equal({"乌龙茶|茶|-|-|-|0|2020-1-1", "红茶|茶|5,000,000|873|705|1.74|" & Today}, Rows(f.ListView22))
         Assert.Equal("-", Sql("select baidunum from keywords where keys = '乌龙茶'"))
     End Sub
 
@@ -92,12 +92,12 @@ Public Class DatabaseTests
         f.CheckBox20.Checked = True
         f.CheckBox21.Checked = True
         f.Button63.PerformClick()
-        ' 4, 14 and 5 titles hold 乌龙茶, 绿茶, 红茶: months 4000, 14000, 5000, in number order.
+        ' Months of 乌龙茶, 绿茶, 红茶 (4, 14 and 5 titles): 909, 3608, 873, in number order.
         click(3)
-        Assert.Equal("乌龙茶,红茶,绿茶", Names(f.ListView22))
+        Assert.Equal("红茶,乌龙茶,绿茶", Names(f.ListView22))
         Assert.True(FreeBaiduKey.listviewsort(3))
         f.Button64.PerformClick()
-        Assert.Equal({"乌龙茶|茶|4,000|4000|4800|10000|" & Today, "绿茶|茶|14,000|14000|16800|10000|" & Today, "红茶|茶|5,000|5000|6000|10000|" & Today}, Rows(f.ListView22))
+        Assert.Equal({"乌龙茶|茶|4,000,000|909|721|2.27|" & Today, "绿茶|茶|14,000,000|3608|2482|2.57|" & Today, "红茶|茶|5,000,000|873|705|1.74|" & Today}, Rows(f.ListView22))
         Assert.False(FreeBaiduKey.listviewsort(3))
     End Sub
 

@@ -1,8 +1,9 @@
 ''' <summary>
 ''' The three mining jobs (one seed, the seed list, the plan list) run from their buttons against
 ''' the engines stand-in, then the BaseKws rules they rest on. From pages.txt a keyword in m titles
-''' has count m×1000, index month m×1000 and day m×1200, so its score is 10000; the seeds below have
-''' small closed sets of suggestions (each title suggests only itself).
+''' has count m×1,000,000 and, for each title of age a, 1000 \ (a + 1) in its month index and
+''' 1000 \ (a + 2) in its day index; the seeds below have small closed sets of suggestions (each
+''' title suggests only itself).
 ''' </summary>
 Public Class MiningTests
     ''' <summary>A date as the program writes adddate, d days from today.</summary>
@@ -27,16 +28,16 @@ Public Class MiningTests
         f.Button1.PerformClick()
         Assert.Equal({"已暂停", "开始挖掘"}, {f.status1.Text, f.Button1.Text})
         Assert.Equal(2, f.ListView1.Items.Count)
-        ' Same seed: the list is kept and completed. "coffee" is in two titles.
+        ' Same seed: the list is kept and completed. "coffee" is in two titles, 0 and 14 days old.
         f.Button1.PerformClick()
-        Assert.Equal({"coffee|2,000|2000|2400|10000", "coffee beans online shop|1,000|1000|1200|10000", "coffee or tea? caffeine compared|1,000|1000|1200|10000"}, Rows(f.ListView1))
+        Assert.Equal({"coffee|2,000,000|1066|562|5.33", "coffee beans online shop|1,000,000|1000|500|10", "coffee or tea? caffeine compared|1,000,000|66|62|0.66"}, Rows(f.ListView1))
         Assert.Equal(3, f.ListView2.Items.Count)
         Assert.Equal("已完成", f.status1.Text)
         Assert.True(f.GroupBox4.Enabled)
         ' Another seed starts a new list.
         f.TextBox1.Text = "咖啡"
         f.Button1.PerformClick()
-        Assert.Equal({"咖啡|1,000|1000|1200|10000", "咖啡与健康|1,000|1000|1200|10000"}, Rows(f.ListView1))
+        Assert.Equal({"咖啡|1,000,000|83|76|0.83", "咖啡与健康|1,000,000|83|76|0.83"}, Rows(f.ListView1))
     End Sub
 
     <Fact>
@@ -72,7 +73,7 @@ Public Class MiningTests
         Assert.Equal({"已暂停", "开始挖掘"}, {f.status1.Text, f.Button5.Text})
         Assert.Null(f.ListView7.Items(0).Tag)
         f.Button5.PerformClick()
-        Assert.Equal({"咖啡|1,000|1000|1200|10000", "咖啡与健康|1,000|1000|1200|10000"}, Rows(f.ListView7))
+        Assert.Equal({"咖啡|1,000,000|83|76|0.83", "咖啡与健康|1,000,000|83|76|0.83"}, Rows(f.ListView7))
         Assert.Equal({"ok", "ok"}, f.ListView7.Items.Cast(Of ListViewItem).Select(Function(r) r.Tag))
         Assert.Equal("已完成", f.status1.Text)
     End Sub
@@ -120,8 +121,8 @@ Public Class MiningTests
         Mine(f, "绿茶蛋糕")
         Mine(f, "喝绿茶的好处")
         ' Today's row gives its own figures (3000 / 2000 × 10000); the older one is fetched anew.
-        Assert.Equal({"绿茶蛋糕|2,000|3000|4000|15000", "喝绿茶的好处|1,000|1000|1200|10000"}, Rows(f.ListView1))
-        Assert.Equal("绿茶/1000/1200/1,000/" & Day(0), Sql("select parentkeys||'/'||monthrank||'/'||dayrank||'/'||baidunum||'/'||adddate from keywords where keys = ?", "喝绿茶的好处"))
+        Assert.Equal({"绿茶蛋糕|2,000|3000|4000|15000", "喝绿茶的好处|1,000,000|90|83|0.9"}, Rows(f.ListView1))
+        Assert.Equal("绿茶/90/83/1,000,000/" & Day(0), Sql("select parentkeys||'/'||monthrank||'/'||dayrank||'/'||baidunum||'/'||adddate from keywords where keys = ?", "喝绿茶的好处"))
         Assert.Equal(2L, Sql("select count(id) from keywords"))
     End Sub
 

@@ -4,18 +4,18 @@
 ''' </summary>
 Public Class RankTests
 
-    ' 绿茶 is in 14 titles: count 14,000, month index 14000; Baidu's page 0 promotes three of them
-    ' (lvcha, shop: 推广; greentea: baidu.php), and of its ten results three are home pages (lvcha,
-    ' greentea, chaye) and six at most 3 days old: 0.3 + 0.3 + 0.6. 红茶 is in 5: two promoted
-    ' (hongcha, shop), two home pages (chaye, hongcha), two recent (chaye, chaye/hongcha): 0.6.
-    ' m5 = month * 10000 / count = 10000 for both, so seo1 = 0.
+    ' 绿茶 is in 14 titles: count 14,000,000, month index 3608; Baidu's page 0 promotes three of
+    ' them (lvcha, shop: 推广; greentea: baidu.php), and of its ten results three are home pages
+    ' (lvcha, greentea, chaye) and six at most 3 days old: 0.3 + 0.3 + 0.6; m5 = month * 10000 /
+    ' count = 2.58, so seo1 = 0.5. 咖啡 is in one title, 11 days old and no home page: count
+    ' 1,000,000, month 83, m5 = 0.83, so seo1 = 0.8.
     <Fact>
     Public Sub AnalysisOfTwoKeywordsFillsEveryColumn()
         Dim f = StartProgram()
         f.TabControl1.SelectedTab = f.TabPage4
-        f.txtdbkw.Text = "绿茶" & vbCrLf & " " & vbCrLf & "红茶"
+        f.txtdbkw.Text = "绿茶" & vbCrLf & " " & vbCrLf & "咖啡"
         f.Button46.PerformClick()
-        Assert.Equal({"绿茶|14,000|14000|3|3|6|1.2", "红茶|5,000|5000|2|2|2|0.6"}, Rows(f.ListView19))
+        Assert.Equal({"绿茶|14,000,000|3608|3|3|6|1.7", "咖啡|1,000,000|83|0|0|0|0.8"}, Rows(f.ListView19))
         Assert.Equal("已完成", f.status1.Text)
         Assert.Equal("开始分析", f.Button46.Text)
     End Sub

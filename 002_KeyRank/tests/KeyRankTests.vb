@@ -72,15 +72,15 @@ Public Class KeyRankTests
     <Fact>
     Public Sub BaiduCountAsPrinted()
         Dim u As New seoindex.CSeo
-        Assert.Equal("14,000", u.GetBaiduS("绿茶"))
+        Assert.Equal("14,000,000", u.GetBaiduS("绿茶"))
         Assert.Equal("", u.GetBaiduS("普洱"))
     End Sub
 
-    ''' <summary>The stand-in reports 1200 a day and 1000 a month per matching title.</summary>
+    ''' <summary>The stand-in adds 1000 \ (age + 2) a day and 1000 \ (age + 1) a month per matching title.</summary>
     <Fact>
     Public Sub IndexIsDayDashMonth()
         Dim g As New baiduindex.GetIndex
-        Assert.Equal("16800-14000", g.GetData("绿茶", "", Nothing))
+        Assert.Equal("2482-3608", g.GetData("绿茶", "", Nothing))
         Assert.NotEqual("", g.RndKey)
         Assert.Equal("-0", g.GetData("普洱", g.RndKey, g.Cookies))
         Assert.Equal(1, g.Cookies.Count)

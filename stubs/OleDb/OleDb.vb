@@ -72,7 +72,8 @@ Namespace Global.System.Data.OleDb
 
     ''' <summary>
     ''' Runs CommandText on Connection. Jet date literals such as #2024-5-1# become the strings
-    ''' '2024-5-1', because the dates are stored as text.
+    ''' '2024-5-1', because the dates are stored as text. As with Jet, a parameter whose value is
+    ''' Nothing makes the command throw.
     ''' </summary>
     Public Class OleDbCommand
         Public Property CommandText As String
@@ -88,6 +89,7 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Private Function MakeCommand() As SqliteCommand
+            If Parameters.Contains(Nothing) Then Throw New InvalidOperationException("No value given for one or more required parameters.")
             Dim cmd As New SqliteCommand(Regex.Replace(CommandText, "#([^#]*)#", "'$1'"), Connection.Conn)
             For Each v In Parameters
                 ' A parameter without a name is bound to the next unnamed "?".

@@ -123,9 +123,12 @@ Module Engines
         ElseIf where = "index.baidu.com/main/word.php" Then
             ' A fresh key with every reply, and a cookie for a caller that has none yet.
             q = HttpUtility.ParseQueryString(uri.Query, Encoding.GetEncoding("gb2312"))
-            Dim n As Integer = Matches(q("word")).Count
-            text = "{""status"":" & If(n = 0, 1, 0) & ",""key"":""" & Guid.NewGuid().ToString("N").Substring(0, 8) & """"
-            If n > 0 Then text &= ",""day"":""" & n * 1200 & """,""month"":""" & n * 1000 & """"
+            ' Each matching page of age a days adds 1000 \ (a + 1) to the month figure and
+            ' 1000 \ (a + 2) to the day figure, so fresh pages weigh most and the index does not
+            ' move in step with the result count (1,000,000 a page, see BaiduPage).
+            Dim m As List(Of String()) = Matches(q("word"))
+            text = "{""status"":" & If(m.Count = 0, 1, 0) & ",""key"":""" & Guid.NewGuid().ToString("N").Substring(0, 8) & """"
+            If m.Count > 0 Then text &= ",""day"":""" & m.Sum(Function(p) 1000 \ (CInt(p(1)) + 2)) & """,""month"":""" & m.Sum(Function(p) 1000 \ (CInt(p(1)) + 1)) & """"
             text &= "}"
             If cookie = "" Then head = "Set-Cookie: BAIDUID=" & Guid.NewGuid().ToString("N") & "; path=/" & vbCrLf
         ElseIf where = "kwstats.example/setkwsnum.asp" Then
@@ -140,13 +143,13 @@ Module Engines
     End Function
 
     ''' <summary>
-    ''' A Baidu result page from offset pn: the count line, on page 0 the promoted pages (kind 1
-    ''' labelled 推广, kind 2 through baidu.php), then ten results with their snapshot date, all
-    ''' between the 来百度推广 link and the 下一页 pager.
+    ''' A Baidu result page from offset pn: the count line (1,000,000 a matching page), on page 0
+    ''' the promoted pages (kind 1 labelled 推广, kind 2 through baidu.php), then ten results with
+    ''' their snapshot date, all between the 来百度推广 link and the 下一页 pager.
     ''' </summary>
     Private Function BaiduPage(ByVal m As List(Of String()), ByVal pn As Integer) As String
         Dim sb As New StringBuilder("<html><body><div id=""u""><a href=""http://e.baidu.com/"">来百度推广</a></div>")
-        If m.Count > 0 Then sb.AppendFormat("<div class=""nums"">找到相关结果约{0:#,##0}个</div>", m.Count * 1000)
+        If m.Count > 0 Then sb.AppendFormat("<div class=""nums"">找到相关结果约{0:#,##0}个</div>", m.Count * 1000000)
         For i As Integer = 0 To m.Count - 1
             If pn = 0 And m(i)(2) = "1" Then sb.AppendFormat("<table class=""ec_pp_f"" id=""30{2}""><tr><td><a href=""http://{0}"" target=""_blank"">{1}</a> <a href=""http://e.baidu.com/"">推广</a><br><font color=""#008000"">{0}</font></td></tr></table>", m(i)(0), m(i)(3), i + 1)
             If pn = 0 And m(i)(2) = "2" Then sb.AppendFormat("<table class=""ec_pp_f"" id=""40{2}""><tr><td><a href=""http://www.baidu.com/baidu.php?url={2}"" target=""_blank"">{1}</a><br><font color=""#008000"">{0}</font></td></tr></table>", m(i)(0), m(i)(3), i + 1)
