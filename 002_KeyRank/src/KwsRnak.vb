@@ -60,6 +60,7 @@ Public Class KwsRnak
         ' instead of leaving the method.
         On Error Resume Next
         BaiduUrlStr = ""
+        Baidustr = ""
         Dim temp1 As String
         Dim Keystr As String = ""
         Dim Bok As Boolean
@@ -120,6 +121,9 @@ Public Class KwsRnak
                             BaiduUrlPage = j
                             Return rank1
                         End If
+                        ' A match at or below rank is passed over, and the next entry is tested
+                        ' anew.
+                        Bok = False
                     End If
                 Else
                     tgrank += 1
@@ -216,6 +220,7 @@ Public Class KwsRnak
                             s1 = Nothing
                             Return rank1
                         End If
+                        Bok = False
                     End If
                 End If
             Next
@@ -278,6 +283,7 @@ Public Class KwsRnak
                             s1 = Nothing
                             Return rank1
                         End If
+                        Bok = False
                     End If
                 End If
             Next
@@ -298,6 +304,7 @@ Public Class KwsRnak
     Public Function GetSogouRank(s As Integer, rank As Integer, Optional jq As Boolean = False) As Integer
         On Error Resume Next
         SogouUrlStr = ""
+        Sogoustr = ""
         Dim temp1 As String = ""
         Dim Bok As Boolean
         Dim j As Integer, i As Integer, rank1 As Integer, rank2 As Integer, m As Integer
@@ -306,8 +313,8 @@ Public Class KwsRnak
         rank1 = 0
         For j = s To vMaxnum - 1
             m = 10 * j
-            ' The same 10 * j value is sent as the page parameter.
-            info = "http://www.sogou.com/web?query=" & strkey & "&page=" & m
+            ' Sogou takes the page number, counted from 1, not the offset.
+            info = "http://www.sogou.com/web?query=" & strkey & "&page=" & j + 1
             Dim html1 As String = BaseFun.GetHttpPage(info, "gb2312")
             Dim s1 As Object = Split(html1, " class=""ff"" ")
             For i = 1 To UBound(s1)
@@ -337,6 +344,7 @@ Public Class KwsRnak
                             s1 = Nothing
                             Return rank1
                         End If
+                        Bok = False
                     End If
                 End If
             Next
@@ -361,6 +369,7 @@ Public Class KwsRnak
     Public Function GetSoSoRank(s As Integer, rank As Integer, Optional jq As Boolean = False) As Integer
         On Error Resume Next
         SoSoUrlStr = ""
+        SoSostr = ""
         Dim temp1 As String = ""
         Dim Bok As Boolean
         Dim j As Integer, i As Integer, rank1 As Integer, rank2 As Integer, m As Integer
@@ -369,7 +378,7 @@ Public Class KwsRnak
         rank1 = 0
         For j = s To vMaxnum - 1
             m = 10 * j
-            info = "http://www.soso.com/q?w=" & strkey & "&pg=" & m
+            info = "http://www.soso.com/q?w=" & strkey & "&pg=" & j + 1
             Dim html1 As String = BaseFun.GetHttpPage(info, "gb2312")
             Dim s1 As Object = Split(html1, "><h3><a")
             For i = 1 To UBound(s1)
@@ -399,6 +408,7 @@ Public Class KwsRnak
                             s1 = Nothing
                             Return rank1
                         End If
+                        Bok = False
                     End If
                 End If
             Next
@@ -423,6 +433,7 @@ Public Class KwsRnak
     Public Function GetYoudaoRank(s As Integer, rank As Integer, Optional jq As Boolean = False) As Integer
         On Error Resume Next
         YoudaoUrlStr = ""
+        Youdaostr = ""
         Dim temp1 As String = ""
         Dim Bok As Boolean
         Dim j As Integer, i As Integer, rank1 As Integer, rank2 As Integer, m As Integer
@@ -465,6 +476,7 @@ Public Class KwsRnak
                             s1 = Nothing
                             Return rank1
                         End If
+                        Bok = False
                     End If
                 End If
             Next
@@ -489,6 +501,7 @@ Public Class KwsRnak
     Public Function GetBingRank(s As Integer, rank As Integer, Optional jq As Boolean = False) As Integer
         On Error Resume Next
         BingUrlStr = ""
+        Bingstr = ""
         Dim temp1 As String = ""
         Dim Bok As Boolean
         Dim j As Integer, i As Integer, rank1 As Integer, rank2 As Integer, m As Integer
@@ -529,6 +542,7 @@ Public Class KwsRnak
                             s1 = Nothing
                             Return rank1
                         End If
+                        Bok = False
                     End If
                 End If
             Next

@@ -35,6 +35,8 @@ Public Class KeyRankTests
     <Fact>
     Public Sub OnlyAPositionAboveRankCounts()
         Assert.Equal(4, Rnak("www.chaye.example").GetGoogleRank(0, 2))
+        ' The match at 2 is passed over; the organic entry after it isn't the site.
+        Assert.Equal(4, Rnak("www.chaye.example").GetBaiduRank(0, 2))
     End Sub
 
     <Fact>

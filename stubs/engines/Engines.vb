@@ -20,6 +20,7 @@ Module Engines
     ''' <summary>
     ''' Result pages by host and path: query charset, keyword and offset parameters, page charset,
     ''' then the page head, one result ({0} address, {1} title, {2} position) and the page foot.
+    ''' Sogou's "page" and SoSo's "pg" are page numbers from 1, the others offsets from 0.
     ''' </summary>
     Private Results As New Dictionary(Of String, String()) From {
         {"www.google.com.hk/search", {"utf-8", "q", "start", "gb2312", "<html><body><ol>", "<li class=g><h3 class=r><a href=""http://{0}"">{1}</a></h3><cite>{0}</cite></li>", "</ol></body></html>"}},
@@ -107,7 +108,8 @@ Module Engines
             q = HttpUtility.ParseQueryString(uri.Query, Encoding.GetEncoding(r(0)))
             Dim m As List(Of String()) = Matches(q(r(1)))
             Dim sb As New StringBuilder(r(4))
-            For i As Integer = Val(q(r(2))) To Math.Min(Val(q(r(2))) + 10, m.Count) - 1
+            Dim first As Integer = If(r(2) = "page" Or r(2) = "pg", Math.Max(Val(q(r(2))) - 1, 0) * 10, Val(q(r(2))))
+            For i As Integer = first To Math.Min(first + 10, m.Count) - 1
                 sb.AppendFormat(r(5), m(i)(0), m(i)(3), i + 1)
             Next
             text = sb.Append(r(6)).ToString()
