@@ -541,6 +541,7 @@ Label:
             MainForm.Button13.Enabled = True
             oldkw(1) = ""
             MainForm.txtkw.Text = "1"
+            MainForm.GroupBox6.Enabled = True
             Exit Sub
         Else
             If kwcc <> "" Then lstview.Items.Clear()

@@ -202,9 +202,9 @@ Partial Module BaseKws
         Dim ins As String
         For i As Integer = 0 To MainForm.ListView13.Items.Count - 1
             ins = Trim(MainForm.ListView13.Items(i).Text)
-            ' A blank entry in ListView13 matches any non-empty text, because InStr with an empty
-            ' search string returns 1.
-            If InStr(strs, ins) <> 0 Then
+            ' A blank entry in ListView13 is skipped, because InStr with an empty search string
+            ' returns 1 and would match any non-empty text.
+            If ins <> "" And InStr(strs, ins) <> 0 Then
                 Return True
             End If
         Next
@@ -297,6 +297,7 @@ Partial Module BaseKws
 
         Dim sqlstr As String
         sqlstr = "select subtxt from kws where id = " & l
+        If myConn.State = ConnectionState.Closed Then myConn.Open()
         Dim ordCmdNd As New OleDbCommand
         ordCmdNd.Connection = myConn
         ordCmdNd.CommandText = sqlstr
@@ -407,6 +408,7 @@ Partial Module BaseKws
                 num2 = 0
                 num1 = 0
                 num3 = 0
+                aiz = False
 
                 pgs = w.GetBaiduUrlSrc(str1, "0")
                 ' Index 0 of pgs is skipped. Results from news.baidu.com and URLs of 5 characters

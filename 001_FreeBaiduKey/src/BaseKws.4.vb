@@ -41,6 +41,7 @@ Partial Module BaseKws
                 MainForm.GroupBox19.Enabled = True
                 MainForm.Button63.Enabled = True
                 MainForm.status1.Text = "已暂停"
+                myAdor.Close()
                 Exit Sub
             End If
             Dim PMdouble As Decimal
@@ -145,7 +146,11 @@ Partial Module BaseKws
             ' rerunning after a pause skips finished rows.
             If MainForm.ListView22.Items(myi).ImageKey = "" Then '当任务已结束，则不再继续查询
                 ' Removes subitems 2 to 6 (count, month, day, score, date) and keeps the keyword
-                ' and parent. They are re-added below in the same column order.
+                ' and parent. They are re-added below in the same column order, the old figures
+                ' where their box is not ticked.
+                indexd = MainForm.ListView22.Items(myi).SubItems(2).Text
+                Bb = MainForm.ListView22.Items(myi).SubItems(3).Text
+                Aa = MainForm.ListView22.Items(myi).SubItems(4).Text
                 For ii = 0 To 4
                     MainForm.ListView22.Items(myi).SubItems.RemoveAt(2)
                     MainForm.ListView23.Items(myi).SubItems.RemoveAt(2)
@@ -166,6 +171,9 @@ Partial Module BaseKws
                     myAdoc.Parameters.AddWithValue("@keys", mykey)
                     myAdoc.ExecuteNonQuery()
                     myAdoc.Parameters.Clear()
+                Else
+                    MainForm.ListView22.Items(myi).SubItems.Add(indexd)
+                    MainForm.ListView23.Items(myi).SubItems.Add(indexd)
                 End If
                 If MainForm.CheckBox21.Checked = True Then
                     System.Windows.Forms.Application.DoEvents()
@@ -206,6 +214,11 @@ Partial Module BaseKws
                         myAdoc.ExecuteNonQuery()
                         myAdoc.Parameters.Clear()
                     End If
+                Else
+                    MainForm.ListView22.Items(myi).SubItems.Add(Bb)
+                    MainForm.ListView22.Items(myi).SubItems.Add(Aa)
+                    MainForm.ListView23.Items(myi).SubItems.Add(Bb)
+                    MainForm.ListView23.Items(myi).SubItems.Add(Aa)
                 End If
 
 

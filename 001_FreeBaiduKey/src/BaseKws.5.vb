@@ -41,7 +41,7 @@ Partial Module BaseKws
 
         Dim strTemp As String = ""
         ' The text holds words separated by "#". Trim and ToLower act on the whole string, so only
-        ' the outer spaces go.
+        ' the outer spaces go; the rows are lowercased for the test and empty words are skipped.
         If MainForm.TextBox3.Text <> "" Then
 
             Select Case MainForm.ComboBox3.SelectedIndex
@@ -55,7 +55,7 @@ Partial Module BaseKws
 
                         arrTemp = MainForm.TextBox3.Text.Trim.ToLower.Split("#")
                         For j = 0 To UBound(arrTemp)
-                            If InStr(MainForm.ListView1.Items.Item(i).Text, arrTemp(j)) Then
+                            If arrTemp(j) <> "" And InStr(MainForm.ListView1.Items.Item(i).Text.ToLower, arrTemp(j)) Then
                                 strTemp = strTemp & "," & i
                             End If
                         Next
@@ -96,7 +96,7 @@ GetOut:
 
                         arrTemp = MainForm.TextBox3.Text.Trim.ToLower.Split("#")
                         For j = 0 To UBound(arrTemp)
-                            If InStr(MainForm.ListView1.Items.Item(i).Text, arrTemp(j)) > 0 Then
+                            If arrTemp(j) <> "" And InStr(MainForm.ListView1.Items.Item(i).Text.ToLower, arrTemp(j)) > 0 Then
                                 strTemp = strTemp & "," & i
                                 Exit For
                             End If
@@ -130,7 +130,7 @@ GetOut:
                     For i = 0 To MainForm.ListView1.Items.Count - 1
                         If MainForm.ListView1.Items.Item(i).SubItems(1).Text <> "-" And MainForm.ListView1.Items.Item(i).SubItems(1).Text <> "" Then
 
-                            If CLng(Replace(MainForm.ListView1.Items.Item(i).SubItems(1).Text, ",", "")) = CInt(MainForm.TextBox4.Text) Then
+                            If CLng(Replace(MainForm.ListView1.Items.Item(i).SubItems(1).Text, ",", "")) = CLng(MainForm.TextBox4.Text) Then
                             Else
                                 strTemp = strTemp & "," & i
                             End If
@@ -143,7 +143,7 @@ GetOut:
                     For i = 0 To MainForm.ListView1.Items.Count - 1
                         If MainForm.ListView1.Items.Item(i).SubItems(1).Text <> "-" And MainForm.ListView1.Items.Item(i).SubItems(1).Text <> "" Then
 
-                            If CLng(Replace(MainForm.ListView1.Items.Item(i).SubItems(1).Text, ",", "")) > CInt(MainForm.TextBox4.Text) Then
+                            If CLng(Replace(MainForm.ListView1.Items.Item(i).SubItems(1).Text, ",", "")) > CLng(MainForm.TextBox4.Text) Then
                             Else
                                 strTemp = strTemp & "," & i
                             End If
@@ -195,7 +195,7 @@ GetOut:
                     Next
 
                 Case 0
-                    For i = 1 To MainForm.ListView1.Items.Count - 1
+                    For i = 0 To MainForm.ListView1.Items.Count - 1
                         If MainForm.ListView1.Items.Item(i).SubItems(2).Text <> "-" And MainForm.ListView1.Items.Item(i).SubItems(2).Text <> "" Then
 
                             If CLng(Replace(MainForm.ListView1.Items.Item(i).SubItems(2).Text, ",", "")) > CLng(MainForm.TextBox5.Text) Then
@@ -207,7 +207,7 @@ GetOut:
                     Next
 
                 Case 1
-                    For i = 1 To MainForm.ListView1.Items.Count - 1
+                    For i = 0 To MainForm.ListView1.Items.Count - 1
                         If MainForm.ListView1.Items.Item(i).SubItems(2).Text <> "-" And MainForm.ListView1.Items.Item(i).SubItems(2).Text <> "" Then
 
                             If CLng(Replace(MainForm.ListView1.Items.Item(i).SubItems(2).Text, ",", "")) < CLng(MainForm.TextBox5.Text) Then
@@ -248,7 +248,7 @@ GetOut:
                     Next
 
                 Case 0
-                    For i = 1 To MainForm.ListView1.Items.Count - 1
+                    For i = 0 To MainForm.ListView1.Items.Count - 1
                         If MainForm.ListView1.Items.Item(i).SubItems(3).Text <> "-" And MainForm.ListView1.Items.Item(i).SubItems(3).Text <> "" Then
 
                             If CLng(Replace(MainForm.ListView1.Items.Item(i).SubItems(3).Text, ",", "")) > CLng(MainForm.TextBox6.Text) Then
@@ -260,7 +260,7 @@ GetOut:
                     Next
 
                 Case 1
-                    For i = 1 To MainForm.ListView1.Items.Count - 1
+                    For i = 0 To MainForm.ListView1.Items.Count - 1
                         If MainForm.ListView1.Items.Item(i).SubItems(3).Text <> "-" And MainForm.ListView1.Items.Item(i).SubItems(3).Text <> "" Then
 
                             If CLng(Replace(MainForm.ListView1.Items.Item(i).SubItems(3).Text, ",", "")) < CLng(MainForm.TextBox6.Text) Then
@@ -300,7 +300,7 @@ GetOut:
 
                 ' Collects rows at or below the threshold, so only larger values stay.
                 Case 0
-                    For i = 1 To MainForm.ListView1.Items.Count - 1
+                    For i = 0 To MainForm.ListView1.Items.Count - 1
                         If MainForm.ListView1.Items.Item(i).SubItems(4).Text <> "-" And MainForm.ListView1.Items.Item(i).SubItems(4).Text <> "" Then
 
                             If CDbl(Replace(MainForm.ListView1.Items.Item(i).SubItems(4).Text, ",", "")) <= CDbl(MainForm.TextBox7.Text) Then
@@ -312,7 +312,7 @@ GetOut:
 
                 ' Collects rows at or above the threshold, so only smaller values stay.
                 Case 1
-                    For i = 1 To MainForm.ListView1.Items.Count - 1
+                    For i = 0 To MainForm.ListView1.Items.Count - 1
                         If MainForm.ListView1.Items.Item(i).SubItems(4).Text <> "-" And MainForm.ListView1.Items.Item(i).SubItems(4).Text <> "" Then
 
                             If CDbl(Replace(MainForm.ListView1.Items.Item(i).SubItems(4).Text, ",", "")) >= CDbl(MainForm.TextBox7.Text) Then

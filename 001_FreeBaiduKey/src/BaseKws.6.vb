@@ -6,7 +6,8 @@ Partial Module BaseKws
     ''' </summary>
     Public Sub Filter2()
         ' A failing conversion or index does not stop the filter; execution goes on with the next
-        ' statement.
+        ' statement. Rows are listed in the Else of each comparison, so a row whose cell is missing
+        ' or won't convert stays, as in Filter1.
         On Error Resume Next
         Dim i, k As Integer
         Dim str As String = ""
@@ -16,13 +17,13 @@ Partial Module BaseKws
                 Case 0 '不包含
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         ' Words are separated by "#", so "a#b" gives two words. An empty word, as
-                        ' in "a##b", is found at position 1 of any non-empty text and so matches
-                        ' every row.
+                        ' in "a##b", would be found at position 1 of any text, so it is skipped.
+                        ' Rows are lowercased like the words.
                         keysarr = MainForm.TextBox21.Text.Trim.ToLower.Split("#")
                         For k = 0 To UBound(keysarr)
                             ' There is no Exit For here, so a row can be listed once per matching
                             ' word. That is harmless because it only sets Checked again.
-                            If InStr(MainForm.ListView7.Items(i).Text, keysarr(k)) Then
+                            If keysarr(k) <> "" And InStr(MainForm.ListView7.Items(i).Text.ToLower, keysarr(k)) Then
                                 str = str & "," & CStr(i)
                             End If
                         Next
@@ -52,7 +53,7 @@ Recheck:
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         keysarr = MainForm.TextBox21.Text.Trim.ToLower.Split("#")
                         For k = 0 To UBound(keysarr)
-                            If InStr(MainForm.ListView7.Items(i).Text, keysarr(k)) > 0 Then
+                            If keysarr(k) <> "" And InStr(MainForm.ListView7.Items(i).Text.ToLower, keysarr(k)) > 0 Then
                                 str = str & "," & CStr(i)
                                 ' Exit For keeps each index unique. The removal below depends on
                                 ' ascending indices that appear only once.
@@ -81,7 +82,8 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(1).Text <> "-" And MainForm.ListView7.Items(i).SubItems(1).Text <> "" Then
                             ' Thousands separators are stripped first, so "1,234" compares as
                             ' 1234.
-                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(1).Text, ",", "")) <> CInt(MainForm.TextBox22.Text) Then
+                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(1).Text, ",", "")) = CLng(MainForm.TextBox22.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -89,7 +91,8 @@ Recheck:
                 Case 0 '大于
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         If MainForm.ListView7.Items(i).SubItems(1).Text <> "-" And MainForm.ListView7.Items(i).SubItems(1).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(1).Text, ",", "")) <= CInt(MainForm.TextBox22.Text) Then
+                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(1).Text, ",", "")) > CLng(MainForm.TextBox22.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -97,7 +100,8 @@ Recheck:
                 Case 1 '小于
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         If MainForm.ListView7.Items(i).SubItems(1).Text <> "-" And MainForm.ListView7.Items(i).SubItems(1).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(1).Text, ",", "")) >= CLng(MainForm.TextBox22.Text) Then
+                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(1).Text, ",", "")) < CLng(MainForm.TextBox22.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -115,7 +119,8 @@ Recheck:
                 Case 2 '等于
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         If MainForm.ListView7.Items(i).SubItems(2).Text <> "-" And MainForm.ListView7.Items(i).SubItems(2).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(2).Text, ",", "")) <> CLng(MainForm.TextBox23.Text) Then
+                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(2).Text, ",", "")) = CLng(MainForm.TextBox23.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -123,7 +128,8 @@ Recheck:
                 Case 0 '大于
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         If MainForm.ListView7.Items(i).SubItems(2).Text <> "-" And MainForm.ListView7.Items(i).SubItems(2).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(2).Text, ",", "")) <= CLng(MainForm.TextBox23.Text) Then
+                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(2).Text, ",", "")) > CLng(MainForm.TextBox23.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -131,7 +137,8 @@ Recheck:
                 Case 1 '小于
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         If MainForm.ListView7.Items(i).SubItems(2).Text <> "-" And MainForm.ListView7.Items(i).SubItems(2).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(2).Text, ",", "")) >= CLng(MainForm.TextBox23.Text) Then
+                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(2).Text, ",", "")) < CLng(MainForm.TextBox23.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -148,7 +155,8 @@ Recheck:
                 Case 2 '等于
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         If MainForm.ListView7.Items(i).SubItems(3).Text <> "-" And MainForm.ListView7.Items(i).SubItems(3).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(3).Text, ",", "")) <> CLng(MainForm.TextBox24.Text) Then
+                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(3).Text, ",", "")) = CLng(MainForm.TextBox24.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -156,7 +164,8 @@ Recheck:
                 Case 0 '大于
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         If MainForm.ListView7.Items(i).SubItems(3).Text <> "-" And MainForm.ListView7.Items(i).SubItems(3).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(3).Text, ",", "")) <= CLng(MainForm.TextBox24.Text) Then
+                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(3).Text, ",", "")) > CLng(MainForm.TextBox24.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -164,7 +173,8 @@ Recheck:
                 Case 1 '小于
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         If MainForm.ListView7.Items(i).SubItems(3).Text <> "-" And MainForm.ListView7.Items(i).SubItems(3).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(3).Text, ",", "")) >= CLng(MainForm.TextBox24.Text) Then
+                            If CLng(Replace(MainForm.ListView7.Items(i).SubItems(3).Text, ",", "")) < CLng(MainForm.TextBox24.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -183,7 +193,8 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(4).Text <> "-" And MainForm.ListView7.Items(i).SubItems(4).Text <> "" Then
                             ' This column is compared as Double, so fractional values and
                             ' thresholds work. Columns 1 to 3 are compared as whole numbers.
-                            If CDbl(Replace(MainForm.ListView7.Items(i).SubItems(4).Text, ",", "")) <> CDbl(MainForm.TextBox25.Text) Then
+                            If CDbl(Replace(MainForm.ListView7.Items(i).SubItems(4).Text, ",", "")) = CDbl(MainForm.TextBox25.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -191,7 +202,8 @@ Recheck:
                 Case 0 '大于
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         If MainForm.ListView7.Items(i).SubItems(4).Text <> "-" And MainForm.ListView7.Items(i).SubItems(4).Text <> "" Then
-                            If CDbl(Replace(MainForm.ListView7.Items(i).SubItems(4).Text, ",", "")) <= CDbl(MainForm.TextBox25.Text) Then
+                            If CDbl(Replace(MainForm.ListView7.Items(i).SubItems(4).Text, ",", "")) > CDbl(MainForm.TextBox25.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -199,7 +211,8 @@ Recheck:
                 Case 1 '小于
                     For i = 0 To MainForm.ListView7.Items.Count - 1
                         If MainForm.ListView7.Items(i).SubItems(4).Text <> "-" And MainForm.ListView7.Items(i).SubItems(4).Text <> "" Then
-                            If CDbl(Replace(MainForm.ListView7.Items(i).SubItems(4).Text, ",", "")) >= CDbl(MainForm.TextBox25.Text) Then
+                            If CDbl(Replace(MainForm.ListView7.Items(i).SubItems(4).Text, ",", "")) < CDbl(MainForm.TextBox25.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If

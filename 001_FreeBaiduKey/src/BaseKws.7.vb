@@ -5,7 +5,8 @@ Partial Module BaseKws
     ''' </summary>
     Sub Filter3()
         ' Any runtime error, such as text that will not convert to a number, moves on to the next
-        ' statement, so a bad row or limit does not stop the filter.
+        ' statement, so a bad row or limit does not stop the filter. Rows are listed in the Else of
+        ' each comparison, so a row whose cell won't convert stays.
         On Error Resume Next
 
 
@@ -23,14 +24,17 @@ Partial Module BaseKws
                         tmp = MainForm.TextBox27.Text.Trim.ToLower.Split("#"c)
                         For j As Integer = 0 To UBound(tmp)
                             ' If "##" produces an empty term, InStr returns its start position, so
-                            ' that term matches every row.
-                            If InStr(MainForm.ListView22.Items(i).Text, CStr(tmp(j))) <> 0 Then
+                            ' that term is skipped. Rows are lowercased like the terms.
+                            If CStr(tmp(j)) <> "" And InStr(MainForm.ListView22.Items(i).Text.ToLower, CStr(tmp(j))) <> 0 Then
                                 str = str & "," & CStr(i)
                             End If
                         Next
                     Next
                     ' Rows are marked through their Checked flags, so a row matched by several
-                    ' terms is still marked only once.
+                    ' terms is still marked only once. Rows the user checked are unmarked first.
+                    For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
+                        MainForm.ListView22.Items(i).Checked = False
+                    Next
                     tmp = Split(str, ",")
                     For i As Integer = 1 To UBound(tmp)
                         MainForm.ListView22.Items(CInt(tmp(i))).Checked = True
@@ -52,7 +56,7 @@ ZZZ:
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         tmp = MainForm.TextBox27.Text.Trim.ToLower.Split("#"c)
                         For j As Integer = 0 To UBound(tmp)
-                            If InStr(MainForm.ListView22.Items(i).Text, CStr(tmp(j))) > 0 Then
+                            If CStr(tmp(j)) <> "" And InStr(MainForm.ListView22.Items(i).Text.ToLower, CStr(tmp(j))) > 0 Then
                                 str = str & "," & CStr(i)
                                 Exit For
                             End If
@@ -82,7 +86,8 @@ ZZZ:
                         If MainForm.ListView22.Items(i).SubItems(2).Text <> "-" And MainForm.ListView22.Items(i).SubItems(2).Text <> "" Then
                             ' Thousands separators are stripped before converting, so "1,234"
                             ' compares as 1234.
-                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(2).Text, ",", "")) <> CInt(MainForm.TextBox26.Text) Then
+                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(2).Text, ",", "")) = CLng(MainForm.TextBox26.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -90,7 +95,8 @@ ZZZ:
                 Case 0
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).SubItems(2).Text <> "-" And MainForm.ListView22.Items(i).SubItems(2).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(2).Text, ",", "")) <= CInt(MainForm.TextBox26.Text) Then
+                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(2).Text, ",", "")) > CLng(MainForm.TextBox26.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -98,7 +104,8 @@ ZZZ:
                 Case 1
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).SubItems(2).Text <> "-" And MainForm.ListView22.Items(i).SubItems(2).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(2).Text, ",", "")) >= CLng(MainForm.TextBox26.Text) Then
+                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(2).Text, ",", "")) < CLng(MainForm.TextBox26.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -117,7 +124,8 @@ ZZZ:
                 Case 2
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).SubItems(3).Text <> "-" And MainForm.ListView22.Items(i).SubItems(3).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(3).Text, ",", "")) <> CLng(MainForm.TextBox20.Text) Then
+                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(3).Text, ",", "")) = CLng(MainForm.TextBox20.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -125,7 +133,8 @@ ZZZ:
                 Case 0
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).SubItems(3).Text <> "-" And MainForm.ListView22.Items(i).SubItems(3).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(3).Text, ",", "")) <= CLng(MainForm.TextBox20.Text) Then
+                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(3).Text, ",", "")) > CLng(MainForm.TextBox20.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -133,7 +142,8 @@ ZZZ:
                 Case 1
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).SubItems(3).Text <> "-" And MainForm.ListView22.Items(i).SubItems(3).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(3).Text, ",", "")) >= CLng(MainForm.TextBox20.Text) Then
+                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(3).Text, ",", "")) < CLng(MainForm.TextBox20.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -151,7 +161,8 @@ ZZZ:
                 Case 2
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).SubItems(4).Text <> "-" And MainForm.ListView22.Items(i).SubItems(4).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(4).Text, ",", "")) <> CLng(MainForm.TextBox19.Text) Then
+                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(4).Text, ",", "")) = CLng(MainForm.TextBox19.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -159,7 +170,8 @@ ZZZ:
                 Case 0
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).SubItems(4).Text <> "-" And MainForm.ListView22.Items(i).SubItems(4).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(4).Text, ",", "")) <= CLng(MainForm.TextBox19.Text) Then
+                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(4).Text, ",", "")) > CLng(MainForm.TextBox19.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -167,7 +179,8 @@ ZZZ:
                 Case 1
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).SubItems(4).Text <> "-" And MainForm.ListView22.Items(i).SubItems(4).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(4).Text, ",", "")) >= CLng(MainForm.TextBox19.Text) Then
+                            If CLng(Replace(MainForm.ListView22.Items(i).SubItems(4).Text, ",", "")) < CLng(MainForm.TextBox19.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -187,7 +200,8 @@ ZZZ:
                         If MainForm.ListView22.Items(i).SubItems(5).Text <> "-" And MainForm.ListView22.Items(i).SubItems(5).Text <> "" Then
                             ' Column 5 is compared as Double, so fractional values and limits are
                             ' allowed here.
-                            If CDbl(Replace(MainForm.ListView22.Items(i).SubItems(5).Text, ",", "")) <> CDbl(MainForm.TextBox18.Text) Then
+                            If CDbl(Replace(MainForm.ListView22.Items(i).SubItems(5).Text, ",", "")) = CDbl(MainForm.TextBox18.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -195,7 +209,8 @@ ZZZ:
                 Case 0
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).SubItems(5).Text <> "-" And MainForm.ListView22.Items(i).SubItems(5).Text <> "" Then
-                            If CDbl(Replace(MainForm.ListView22.Items(i).SubItems(5).Text, ",", "")) <= CDbl(MainForm.TextBox18.Text) Then
+                            If CDbl(Replace(MainForm.ListView22.Items(i).SubItems(5).Text, ",", "")) > CDbl(MainForm.TextBox18.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If
@@ -203,7 +218,8 @@ ZZZ:
                 Case 1
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).SubItems(5).Text <> "-" And MainForm.ListView22.Items(i).SubItems(5).Text <> "" Then
-                            If CDbl(Replace(MainForm.ListView22.Items(i).SubItems(5).Text, ",", "")) >= CDbl(MainForm.TextBox18.Text) Then
+                            If CDbl(Replace(MainForm.ListView22.Items(i).SubItems(5).Text, ",", "")) < CDbl(MainForm.TextBox18.Text) Then
+                            Else
                                 str = str & "," & CStr(i)
                             End If
                         End If

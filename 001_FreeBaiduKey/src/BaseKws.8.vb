@@ -6,7 +6,8 @@ Partial Module BaseKws
     ''' </summary>
     Public Sub Filter4()
         ' Any failing statement, such as a conversion of a cell that is not a number, is skipped,
-        ' and execution carries on with the next statement.
+        ' and execution carries on with the next statement. Rows are listed in the Else of each
+        ' comparison, so such a row stays.
         On Error Resume Next
         
         Dim i As Integer
@@ -18,11 +19,11 @@ Partial Module BaseKws
             Select Case MainForm.ComboBox35.SelectedIndex
                 Case 0
                     For i = 0 To MainForm.ListView33.Items.Count - 1
-                        ' Words are separated by "#", trimmed and lowercased. The row text is
-                        ' compared as it stands.
+                        ' Words are separated by "#", trimmed and lowercased, and empty words are
+                        ' skipped. The row text is lowercased too.
                         Dim splitUp() As String = MainForm.TextBox35.Text.Trim.ToLower.Split("#")
                         For j = 0 To UBound(splitUp)
-                            If InStr(MainForm.ListView33.Items(i).Text, splitUp(j)) Then
+                            If splitUp(j) <> "" And InStr(MainForm.ListView33.Items(i).Text.ToLower, splitUp(j)) Then
                                 x = x & "," & i
                             End If
                         Next
@@ -32,10 +33,13 @@ Partial Module BaseKws
                     ' 1. With no match, x is "" and the loop does not run.
                     Dim Items = Split(x, ",")
 
+                    For i = 0 To MainForm.ListView33.Items.Count - 1
+                        MainForm.ListView33.Items(i).Checked = False
+                    Next
                     For i = 1 To UBound(Items)
                         ' The Checked flag is used as a temporary keep mark. Any earlier check
-                        ' state is overwritten. A row matching several words is simply marked
-                        ' again.
+                        ' state was cleared just above. A row matching several words is simply
+                        ' marked again.
                         MainForm.ListView33.Items(CInt(Items(i))).Checked = True
                     Next
 
@@ -58,7 +62,7 @@ Stepa:
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         Dim splitUp() As String = MainForm.TextBox35.Text.Trim.ToLower.Split("#")
                         For j = 0 To UBound(splitUp)
-                            If InStr(MainForm.ListView33.Items(i).Text, splitUp(j)) > 0 Then
+                            If splitUp(j) <> "" And InStr(MainForm.ListView33.Items(i).Text.ToLower, splitUp(j)) > 0 Then
                                 x = x & "," & i
                                 Exit For
                             End If
@@ -88,7 +92,8 @@ Stepa:
                         If MainForm.ListView33.Items(i).SubItems(2).Text <> "-" And MainForm.ListView33.Items(i).SubItems(2).Text <> "" Then
                             ' Thousands separators are stripped before conversion, so "1,200"
                             ' compares as 1200.
-                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(2).Text, ",", "")) <> CInt(MainForm.TextBox34.Text) Then
+                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(2).Text, ",", "")) = CLng(MainForm.TextBox34.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -96,7 +101,8 @@ Stepa:
                 Case 0
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).SubItems(2).Text <> "-" And MainForm.ListView33.Items(i).SubItems(2).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(2).Text, ",", "")) <= CInt(MainForm.TextBox34.Text) Then
+                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(2).Text, ",", "")) > CLng(MainForm.TextBox34.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -104,7 +110,8 @@ Stepa:
                 Case 1
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).SubItems(2).Text <> "-" And MainForm.ListView33.Items(i).SubItems(2).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(2).Text, ",", "")) >= CLng(MainForm.TextBox34.Text) Then
+                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(2).Text, ",", "")) < CLng(MainForm.TextBox34.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -127,7 +134,8 @@ Stepa:
                 Case 2
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).SubItems(3).Text <> "-" And MainForm.ListView33.Items(i).SubItems(3).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(3).Text, ",", "")) <> CLng(MainForm.TextBox33.Text) Then
+                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(3).Text, ",", "")) = CLng(MainForm.TextBox33.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -135,7 +143,8 @@ Stepa:
                 Case 0
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).SubItems(3).Text <> "-" And MainForm.ListView33.Items(i).SubItems(3).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(3).Text, ",", "")) <= CLng(MainForm.TextBox33.Text) Then
+                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(3).Text, ",", "")) > CLng(MainForm.TextBox33.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -143,7 +152,8 @@ Stepa:
                 Case 1
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).SubItems(3).Text <> "-" And MainForm.ListView33.Items(i).SubItems(3).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(3).Text, ",", "")) >= CLng(MainForm.TextBox33.Text) Then
+                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(3).Text, ",", "")) < CLng(MainForm.TextBox33.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -163,7 +173,8 @@ Stepa:
                 Case 2
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).SubItems(4).Text <> "-" And MainForm.ListView33.Items(i).SubItems(4).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(4).Text, ",", "")) <> CLng(MainForm.TextBox32.Text) Then
+                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(4).Text, ",", "")) = CLng(MainForm.TextBox32.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -171,7 +182,8 @@ Stepa:
                 Case 0
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).SubItems(4).Text <> "-" And MainForm.ListView33.Items(i).SubItems(4).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(4).Text, ",", "")) <= CLng(MainForm.TextBox32.Text) Then
+                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(4).Text, ",", "")) > CLng(MainForm.TextBox32.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -179,7 +191,8 @@ Stepa:
                 Case 1
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).SubItems(4).Text <> "-" And MainForm.ListView33.Items(i).SubItems(4).Text <> "" Then
-                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(4).Text, ",", "")) >= CLng(MainForm.TextBox32.Text) Then
+                            If CLng(Replace(MainForm.ListView33.Items(i).SubItems(4).Text, ",", "")) < CLng(MainForm.TextBox32.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -201,7 +214,8 @@ Stepa:
                         If MainForm.ListView33.Items(i).SubItems(5).Text <> "-" And MainForm.ListView33.Items(i).SubItems(5).Text <> "" Then
                             ' This column is compared as Double, so fractional values are kept.
                             ' The other three columns are truncated to whole numbers.
-                            If CDbl(Replace(MainForm.ListView33.Items(i).SubItems(5).Text, ",", "")) <> CDbl(MainForm.TextBox31.Text) Then
+                            If CDbl(Replace(MainForm.ListView33.Items(i).SubItems(5).Text, ",", "")) = CDbl(MainForm.TextBox31.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -209,7 +223,8 @@ Stepa:
                 Case 0
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).SubItems(5).Text <> "-" And MainForm.ListView33.Items(i).SubItems(5).Text <> "" Then
-                            If CDbl(Replace(MainForm.ListView33.Items(i).SubItems(5).Text, ",", "")) <= CDbl(MainForm.TextBox31.Text) Then
+                            If CDbl(Replace(MainForm.ListView33.Items(i).SubItems(5).Text, ",", "")) > CDbl(MainForm.TextBox31.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If
@@ -217,7 +232,8 @@ Stepa:
                 Case 1
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).SubItems(5).Text <> "-" And MainForm.ListView33.Items(i).SubItems(5).Text <> "" Then
-                            If CDbl(Replace(MainForm.ListView33.Items(i).SubItems(5).Text, ",", "")) >= CDbl(MainForm.TextBox31.Text) Then
+                            If CDbl(Replace(MainForm.ListView33.Items(i).SubItems(5).Text, ",", "")) < CDbl(MainForm.TextBox31.Text) Then
+                            Else
                                 x = x & "," & i
                             End If
                         End If

@@ -113,6 +113,7 @@ Partial Module BaseKws
                 Dim myStream As Stream = myHttpWebResponse.GetResponseStream
                 myReader = New StreamReader(myStream, System.Text.Encoding.GetEncoding("gb2312"))
                 Dim mycontent As String = myReader.ReadToEnd()
+                myReader.Close()
             End If
             lstview.Items(pos).SubItems.Add(indexw)
             lstview.Items(pos).SubItems.Add(pageindex)
@@ -250,6 +251,7 @@ Partial Module BaseKws
                 Dim myStream As Stream = myHttpWebResponse.GetResponseStream
                 myReader = New StreamReader(myStream, System.Text.Encoding.GetEncoding("gb2312"))
                 Dim mycontent As String = myReader.ReadToEnd()
+                myReader.Close()
 
             End If
             lstview.Items(lstview.Items.Count - 1).SubItems.Add(indexw)
@@ -379,6 +381,7 @@ Partial Module BaseKws
                 Dim myStream As Stream = myHttpWebResponse.GetResponseStream
                 myReader = New StreamReader(myStream, System.Text.Encoding.GetEncoding("gb2312"))
                 Dim mycontent As String = myReader.ReadToEnd()
+                myReader.Close()
             End If
             If n >= 0 Then
                 lstview.Items(n).SubItems.Add(indexw)
@@ -540,12 +543,12 @@ Partial Module BaseKws
     End Function
     ''' <summary>
     ''' True when str2 contains any "#"-separated entry of str1, e.g. "shoe#boot" matches "red
-    ''' boots". An empty entry, as in "shoe#" or "a##b", matches every non-empty str2.
+    ''' boots". An empty entry, as in "shoe#" or "a##b", is skipped.
     ''' </summary>
     Public Function checkinkws(ByVal str1 As String, ByVal str2 As String) As Boolean
         Dim arr1 = Split(str1, "#")
         For i = 0 To UBound(arr1)
-            If InStr(str2, arr1(i)) > 0 Then
+            If arr1(i) <> "" And InStr(str2, arr1(i)) > 0 Then
                 Return True
             End If
         Next
@@ -613,7 +616,7 @@ Partial Module BaseKws
                     reader.Close()
                     cmd.CommandText = sql
                     cmd.Parameters.Clear()
-                    cmd.Parameters.AddWithValue("@parentkeys", MainForm.TextBox1.Text.Trim.ToLower)
+                    cmd.Parameters.AddWithValue("@parentkeys", usekw)
                     cmd.Parameters.AddWithValue("@daynum", dayranknum)
                     cmd.Parameters.AddWithValue("@monthnum", monthranknum)
                     cmd.Parameters.AddWithValue("@baidunum", baidunum)
@@ -621,7 +624,7 @@ Partial Module BaseKws
                     cmd.ExecuteNonQuery()
                 End If
             End If
-
+            reader.Close()
             cmd.Dispose()
         End If
 

@@ -81,12 +81,12 @@ Public Class KwsList
                             MainForm.ListView22.Items(MainForm.ListView22.Items.Count - 1).SubItems.Add(Replace(Date.Today, "/", "-"))
 
                             MainForm.ListView23.Items.Add(keyword)
-                            MainForm.ListView23.Items(MainForm.ListView22.Items.Count - 1).SubItems.Add(keyword)
-                            MainForm.ListView23.Items(MainForm.ListView22.Items.Count - 1).SubItems.Add("-")
-                            MainForm.ListView23.Items(MainForm.ListView22.Items.Count - 1).SubItems.Add("-")
-                            MainForm.ListView23.Items(MainForm.ListView22.Items.Count - 1).SubItems.Add("-")
-                            MainForm.ListView23.Items(MainForm.ListView22.Items.Count - 1).SubItems.Add("-")
-                            MainForm.ListView23.Items(MainForm.ListView22.Items.Count - 1).SubItems.Add(Replace(Date.Today, "/", "-"))
+                            MainForm.ListView23.Items(MainForm.ListView23.Items.Count - 1).SubItems.Add(keyword)
+                            MainForm.ListView23.Items(MainForm.ListView23.Items.Count - 1).SubItems.Add("-")
+                            MainForm.ListView23.Items(MainForm.ListView23.Items.Count - 1).SubItems.Add("-")
+                            MainForm.ListView23.Items(MainForm.ListView23.Items.Count - 1).SubItems.Add("-")
+                            MainForm.ListView23.Items(MainForm.ListView23.Items.Count - 1).SubItems.Add("-")
+                            MainForm.ListView23.Items(MainForm.ListView23.Items.Count - 1).SubItems.Add(Replace(Date.Today, "/", "-"))
                             ' Rank and count columns hold "-" until looked up, and parentkeys
                             ' equals keys.
                             strSQL = "insert into keywords (keys,parentkeys,monthrank,dayrank,baidunum,adddate) values (?,?,'-','-','-',?)"

@@ -53,6 +53,36 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub UpdateOfTheCountAloneKeepsTheIndex()
+        Dim f = StartProgram()
+        f.TabControl1.SelectedIndex = 4
+        FreeBaiduKey.setting_setse = 0
+        Seed("红茶|茶|1,000|500|600")
+        f.Button64.PerformClick()
+        f.CheckBox20.Checked = True
+        f.Button63.PerformClick()
+        ' Score 500/5000000*10000.
+        Assert.Equal({"红茶|茶|5,000,000|500|600|1|" & Today}, Rows(f.ListView22))
+        Assert.Equal(Rows(f.ListView22), Rows(f.ListView23))
+    End Sub
+
+    ''' <summary>A keyword added after a filter gets its cells on its own row of the mirror.</summary>
+    <Fact>
+    Public Sub KwsListFillsTheMirrorRowItAdds()
+        Dim f = StartProgram()
+        f.TabControl1.SelectedIndex = 4
+        Seed("绿茶|茶|-|-|-")
+        f.Button64.PerformClick()
+        f.ComboBox16.SelectedIndex = 1 : f.TextBox27.Text = "绿"
+        f.Button8.PerformClick()
+        Dim k = FreeBaiduKey.My.MyProject.Forms.KwsList
+        f.Button7.PerformClick()
+        k.TextBox1.Text = "红茶"
+        Answering(Sub() k.Button1.PerformClick())
+        Assert.Equal({"绿茶|茶|-|-|-|0|2020-1-1", "红茶|红茶|-|-|-|-|" & Today}, Rows(f.ListView23))
+    End Sub
+
+    <Fact>
     Public Sub QueryListsTheRowsOfOneMainKeywordWithTheirScore()
         Dim f = StartProgram()
         f.TabControl1.SelectedIndex = 5
@@ -131,5 +161,25 @@ Public Class DatabaseTests
         If filter = 3 Then f.Button64.PerformClick() : f.Button8.PerformClick()
         If filter = 4 Then f.TextBox40.Text = "茶" : f.Button9.PerformClick() : f.Button10.PerformClick()
         Assert.Equal(kept.Split(","c).Where(Function(s) s <> "").OrderBy(Function(s) s), Names(lv).Split(","c).Where(Function(s) s <> "").OrderBy(Function(s) s))
+    End Sub
+
+    ''' <summary>
+    ''' Keep "green", then day above 100: a row checked beforehand is no keep mark, the word matches
+    ''' in any case, and a day that is no number stays.
+    ''' </summary>
+    <Theory>
+    <InlineData(3)>
+    <InlineData(4)>
+    Public Sub FiltersIgnoreCaseEarlierChecksAndCellsThatAreNoNumber(ByVal filter As Integer)
+        Dim f = StartProgram()
+        f.TabControl1.SelectedIndex = filter + 1
+        Seed("Green Tea|茶|5,000|500|n/a", "红茶|茶|5,000|500|600")
+        Dim lv = If(filter = 3, f.ListView22, f.ListView33)
+        If filter = 3 Then f.Button64.PerformClick() Else f.TextBox40.Text = "茶" : f.Button9.PerformClick()
+        lv.FindItemWithText("红茶").Checked = True
+        Dim boxes = If(filter = 3, {f.TextBox27, f.TextBox19}, {f.TextBox35, f.TextBox32})
+        boxes(0).Text = "green" : boxes(1).Text = "100"
+        If filter = 3 Then f.Button8.PerformClick() Else f.Button10.PerformClick()
+        Assert.Equal("Green Tea", Names(lv))
     End Sub
 End Class

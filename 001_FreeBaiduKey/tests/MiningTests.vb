@@ -54,13 +54,18 @@ Public Class MiningTests
         Assert.Equal({"咖啡:咖啡|-|-|-|0" & vbCrLf & "咖啡与健康|-|-|-|0" & vbCrLf, "奶茶:奶茶|-|-|-|0" & vbCrLf & "奶茶的做法 milk tea recipe|-|-|-|0" & vbCrLf}, files)
         Assert.Equal({"奶茶|-|-|-|0", "奶茶的做法 milk tea recipe|-|-|-|0"}, Rows(f.ListView4))
         Assert.Equal({"已完成", "开始挖掘", "1"}, {f.status1.Text, f.Button13.Text, f.txtkw.Text})
+        ' With no limit, the run ends after a full pass over the last seed.
+        f.TextBox8.Text = "" : f.ComboBox1.SelectedIndex = 3
+        Assert.Equal(1, Answering(Sub() f.Button13.PerformClick()))
+        Assert.True(f.GroupBox6.Enabled)
     End Sub
 
     <Fact>
     Public Sub Button5FillsABarePlanRowAndExpandsIt()
         Dim f = StartProgram()
         f.TabControl1.SelectedIndex = 2
-        f.CheckBox13.Checked = True : f.CheckBox14.Checked = True
+        f.CheckBox13.Checked = True : f.CheckBox14.Checked = True : f.CheckBox7.Checked = True
+        Sql("insert into keywords (keys,parentkeys,monthrank,dayrank,baidunum,adddate) values (?,?,?,?,?,?)", "咖啡与健康", "x", "1", "1", "1", Day(-3))
         Dim k = FreeBaiduKey.My.MyProject.Forms.KwsList
         f.Button4.PerformClick()
         Assert.Equal("2", k.TextBox2.Text)
@@ -76,6 +81,8 @@ Public Class MiningTests
         Assert.Equal({"咖啡|1,000,000|83|76|0.83", "咖啡与健康|1,000,000|83|76|0.83"}, Rows(f.ListView7))
         Assert.Equal({"ok", "ok"}, f.ListView7.Items.Cast(Of ListViewItem).Select(Function(r) r.Tag))
         Assert.Equal("已完成", f.status1.Text)
+        ' The older row is updated with the keyword itself as its parent (mode 2).
+        Assert.Equal("咖啡与健康/83", Sql("select parentkeys||'/'||monthrank from keywords where keys = ?", "咖啡与健康"))
     End Sub
 
     <Fact>
@@ -97,7 +104,7 @@ Public Class MiningTests
     <Theory>
     <InlineData("绿茶#红茶", "红茶批发", True)>
     <InlineData("绿茶#红茶", "乌龙茶", False)>
-    <InlineData("绿茶#", "乌龙茶", True)>
+    <InlineData("绿茶#", "乌龙茶", False)>
     Public Sub CheckinkwsFindsAnyWord(ByVal words As String, ByVal kw As String, ByVal found As Boolean)
         Assert.Equal(found, FreeBaiduKey.checkinkws(words, kw))
     End Sub
@@ -167,6 +174,16 @@ Public Class MiningTests
         mode(0).SelectedIndex = 1 : c(0).Text = "蛋糕"
         button.PerformClick()
         Assert.Equal({"绿茶|3,000"}, Rows(lv))
+        ' Columns 2, 3 and 4 above 25, 25 and 1: each stage's first row fails it.
+        c(0).Text = "" : lv.Items.Clear()
+        For Each r In {"甲|-|10|-|-", "乙|-|30|10|-", "丙|-|30|30|0.5", "丁|-|30|30|2"}
+            lv.Items.Add(New ListViewItem(r.Split("|")))
+        Next
+        For Each t In If(n = 1, {f.TextBox5, f.TextBox6, f.TextBox7}, {f.TextBox23, f.TextBox24, f.TextBox25})
+            t.Text = If(t Is f.TextBox7 Or t Is f.TextBox25, "1", "25")
+        Next
+        button.PerformClick()
+        Assert.Equal({"丁|-|30|30|2"}, Rows(lv))
     End Sub
 
     <Fact>

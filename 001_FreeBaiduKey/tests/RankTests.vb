@@ -58,6 +58,7 @@ Public Class RankTests
         Assert.Equal(2L, Sql("select count(*) from kws"))
         f.ListView15.Items.Clear()
         f.ListView16.Items.Clear()
+        FreeBaiduKey.myConn.Close() ' as KwsList and UpdateDb leave it
         f.ComboBox8.SelectedIndex = 0
         f.ComboBox9.SelectedIndex = 0
         Assert.Equal({"www.chaye.example", "www.lvcha.example"}, Rows(f.ListView15))
