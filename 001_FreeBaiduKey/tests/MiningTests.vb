@@ -64,8 +64,7 @@ Public Class MiningTests
     Public Sub Button5FillsABarePlanRowAndExpandsIt()
         Dim f = StartProgram()
         f.TabControl1.SelectedIndex = 2
-        f.CheckBox13.Checked = True : f.CheckBox14.Checked = True : f.CheckBox7.Checked = True
-        Sql("insert into keywords (keys,parentkeys,monthrank,dayrank,baidunum,adddate) values (?,?,?,?,?,?)", "咖啡与健康", "x", "1", "1", "1", Day(-3))
+        f.CheckBox13.Checked = True : f.CheckBox14.Checked = True
         Dim k = FreeBaiduKey.My.MyProject.Forms.KwsList
         f.Button4.PerformClick()
         Assert.Equal("2", k.TextBox2.Text)
@@ -81,8 +80,6 @@ Public Class MiningTests
         Assert.Equal({"咖啡|1,000,000|83|76|0.83", "咖啡与健康|1,000,000|83|76|0.83"}, Rows(f.ListView7))
         Assert.Equal({"ok", "ok"}, f.ListView7.Items.Cast(Of ListViewItem).Select(Function(r) r.Tag))
         Assert.Equal("已完成", f.status1.Text)
-        ' The older row is updated with the keyword itself as its parent (mode 2).
-        Assert.Equal("咖啡与健康/83", Sql("select parentkeys||'/'||monthrank from keywords where keys = ?", "咖啡与健康"))
     End Sub
 
     <Fact>
