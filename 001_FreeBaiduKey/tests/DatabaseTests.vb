@@ -9,6 +9,19 @@ Public Class DatabaseTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' The database tab refreshed over the given rows (as Seed), with no pause between Baidu
+    ''' requests.
+    ''' </summary>
+    Private Function Refreshed(ParamArray rows() As String) As FreeBaiduKey.MainForm
+        Dim f = StartProgram()
+        f.TabControl1.SelectedIndex = 4
+        FreeBaiduKey.setting_setse = 0
+        Seed(rows)
+        f.Button64.PerformClick()
+        Return f
+    End Function
+
     Private Function Names(ByVal lstview As ListView) As String
         Return String.Join(",", lstview.Items.Cast(Of ListViewItem).Select(Function(r) r.Text))
     End Function
@@ -36,11 +49,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub UpdateFillsCountIndexAndScoreAndWritesThemBack()
-        Dim f = StartProgram()
-        f.TabControl1.SelectedIndex = 4
-        FreeBaiduKey.setting_setse = 0
-        Seed("红茶|茶|-|-|-")
-        f.Button64.PerformClick()
+        Dim f = Refreshed("红茶|茶|-|-|-")
         f.CheckBox20.Checked = True
         f.CheckBox21.Checked = True
         f.Button63.PerformClick()
@@ -54,11 +63,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub UpdateOfTheCountAloneKeepsTheIndex()
-        Dim f = StartProgram()
-        f.TabControl1.SelectedIndex = 4
-        FreeBaiduKey.setting_setse = 0
-        Seed("红茶|茶|1,000|500|600")
-        f.Button64.PerformClick()
+        Dim f = Refreshed("红茶|茶|1,000|500|600")
         f.CheckBox20.Checked = True
         f.Button63.PerformClick()
         ' Score 500/5000000*10000.
@@ -69,10 +74,7 @@ Public Class DatabaseTests
     ''' <summary>A keyword added after a filter gets its cells on its own row of the mirror.</summary>
     <Fact>
     Public Sub KwsListFillsTheMirrorRowItAdds()
-        Dim f = StartProgram()
-        f.TabControl1.SelectedIndex = 4
-        Seed("绿茶|茶|-|-|-")
-        f.Button64.PerformClick()
+        Dim f = Refreshed("绿茶|茶|-|-|-")
         f.ComboBox16.SelectedIndex = 1 : f.TextBox27.Text = "绿"
         f.Button8.PerformClick()
         Dim k = FreeBaiduKey.My.MyProject.Forms.KwsList
@@ -96,11 +98,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub CheckBox22LimitsTheUpdateToCheckedRows()
-        Dim f = StartProgram()
-        f.TabControl1.SelectedIndex = 4
-        FreeBaiduKey.setting_setse = 0
-        Seed("红茶|茶|-|-|-", "乌龙茶|茶|-|-|-")
-        f.Button64.PerformClick()
+        Dim f = Refreshed("红茶|茶|-|-|-", "乌龙茶|茶|-|-|-")
         f.ListView22.Items(1).Checked = True
         f.CheckBox20.Checked = True
         f.CheckBox21.Checked = True
@@ -112,11 +110,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub AColumnClickSortsByNumberAndTheNextUpdateOrRefreshRestoresTheOrder()
-        Dim f = StartProgram()
-        f.TabControl1.SelectedIndex = 4
-        FreeBaiduKey.setting_setse = 0
-        Seed("红茶|茶|-|-|-", "绿茶|茶|-|-|-", "乌龙茶|茶|-|-|-")
-        f.Button64.PerformClick()
+        Dim f = Refreshed("红茶|茶|-|-|-", "绿茶|茶|-|-|-", "乌龙茶|茶|-|-|-")
         Dim click = Sub(c As Integer) GetType(ListView).GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ListView22, {New ColumnClickEventArgs(c)})
         click(0)
         f.CheckBox20.Checked = True
