@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 6: the competition analysis, the ranking tab and the help links, through MainForm against
+''' The competition analysis, the ranking tab and the help links, through MainForm against
 ''' the engines stand-in (figures from stubs/engines/pages.txt).
 ''' </summary>
 Public Class RankTests
