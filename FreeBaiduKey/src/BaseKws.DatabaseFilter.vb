@@ -41,11 +41,11 @@ Partial Module BaseKws
                     Next
 ' After each removal the scan restarts from the top, because removing a row shifts later rows up
 ' and the loop bound was fixed when the loop started.
-ZZZ:
+Recheck:
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         If MainForm.ListView22.Items(i).Checked = False Then
                             MainForm.ListView22.Items.Remove(MainForm.ListView22.Items(i))
-                            GoTo ZZZ
+                            GoTo Recheck
                         End If
                     Next
                     ' The Checked flags served only as marks, so they are cleared for the user.

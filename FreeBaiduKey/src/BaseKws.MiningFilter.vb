@@ -72,13 +72,13 @@ Partial Module BaseKws
 
 ' Removing a row shifts the later rows up, so the scan restarts from 0 after each removal instead
 ' of going on with stale indices.
-GetOut:
+Recheck:
 
                     i = 0
                     For i = 0 To MainForm.ListView1.Items.Count - 1
                         If MainForm.ListView1.Items(i).Checked = False Then
                             MainForm.ListView1.Items.Remove(MainForm.ListView1.Items(i))
-                            GoTo GetOut
+                            GoTo Recheck
                         End If
                     Next i
 

@@ -45,12 +45,12 @@ Partial Module BaseKws
 
 ' Removing a row shifts the ones after it, so the scan restarts from row 0 after every removal.
 ' With no marked row, every row is removed.
-Stepa:
+Recheck:
                     i = 0
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         If MainForm.ListView33.Items(i).Checked = False Then
                             MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(i))
-                            GoTo Stepa
+                            GoTo Recheck
                         End If
                     Next
 

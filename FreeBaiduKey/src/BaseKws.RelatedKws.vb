@@ -279,7 +279,7 @@ Partial Module BaseKws
         Dim u
         Dim i, j As Integer
 
-Label:
+Rescan:
         For i = 0 To lstview.Items.Count - 1
             ' status4 reads "done/total", and the number before "/" counts keywords already
             ' expanded. With "3/20", items 0 to 2 are skipped and work resumes at item 3.
@@ -389,10 +389,10 @@ Label:
             End If
         Next
         ' A For loop fixes its upper bound when it starts, so keywords added during the pass are
-        ' not visited. Jumping back to Label repeats the scan while the number before "/" in
+        ' not visited. Jumping back to Rescan repeats the scan while the number before "/" in
         ' status4 is below the item count.
         If Split(MainForm.status4.Text, "/")(0) < lstview.Items.Count Then
-            GoTo Label
+            GoTo Rescan
         End If
         MainForm.Button1.Enabled = True
         MainForm.Button1.Text = "开始挖掘"
@@ -421,7 +421,7 @@ Label:
             k = 500000
         End If
 
-Label:
+Rescan:
         For i = 0 To lstview.Items.Count - 1
             If k > 0 Then
                 ' This is checked before every item, so a batch ends as soon as the list holds k
@@ -506,10 +506,10 @@ Label:
             End If
         Next
         ' A For loop fixes its upper bound when it starts, so keywords added during the pass are
-        ' not visited. Jumping back to Label rescans while the number before "/" in status4 is
+        ' not visited. Jumping back to Rescan rescans while the number before "/" in status4 is
         ' still below the item count.
         If Split(MainForm.status4.Text, "/")(0) < lstview.Items.Count Then
-            GoTo Label
+            GoTo Rescan
         End If
         Select Case MainForm.ComboBox1.SelectedIndex
             Case 3
