@@ -167,7 +167,7 @@ Partial Module BaseKws
                     myAdoc.Parameters.Clear()
                     ' OLE DB binds ? placeholders by position, not by name, so parameters must be
                     ' added in the same order as the placeholders in the SQL.
-                    myAdoc.Parameters.AddWithValue("@baidunum", Convert.ToString(indexd))
+                    myAdoc.Parameters.AddWithValue("@baidunum", indexd)
                     myAdoc.Parameters.AddWithValue("@keys", mykey)
                     myAdoc.ExecuteNonQuery()
                     myAdoc.Parameters.Clear()
@@ -208,8 +208,8 @@ Partial Module BaseKws
                         myAdoc.Parameters.Clear()
                         ' The order must stay monthrank, dayrank, then keys, matching the three
                         ' placeholders.
-                        myAdoc.Parameters.AddWithValue("@monthrank", Convert.ToString(Bb))
-                        myAdoc.Parameters.AddWithValue("@dayrank", Convert.ToString(Aa))
+                        myAdoc.Parameters.AddWithValue("@monthrank", Bb)
+                        myAdoc.Parameters.AddWithValue("@dayrank", Aa)
                         myAdoc.Parameters.AddWithValue("@keys", mykey)
                         myAdoc.ExecuteNonQuery()
                         myAdoc.Parameters.Clear()
@@ -226,7 +226,7 @@ Partial Module BaseKws
                 ' 10000.
                 If MainForm.ListView22.Items(myi).SubItems(2).Text <> "-" And MainForm.ListView22.Items(myi).SubItems(2).Text <> "0" And MainForm.ListView22.Items(myi).SubItems(3).Text <> "-" And MainForm.ListView22.Items(myi).SubItems(3).Text <> "0" Then
                     PMdouble = CInt(MainForm.ListView22.Items(myi).SubItems(3).Text) / CInt(MainForm.ListView22.Items(myi).SubItems(2).Text) * 10000
-                    SeoZs = Convert.ToDouble(GetSeoZs(PMdouble))
+                    SeoZs = GetSeoZs(PMdouble)
                     MainForm.ListView22.Items(myi).SubItems.Add(SeoZs)
                     MainForm.ListView23.Items(myi).SubItems.Add(SeoZs)
                 Else

@@ -25,8 +25,8 @@ Partial Module BaseKws
                         For j As Integer = 0 To UBound(tmp)
                             ' If "##" produces an empty term, InStr returns its start position, so
                             ' that term is skipped. Rows are lowercased like the terms.
-                            If CStr(tmp(j)) <> "" And InStr(MainForm.ListView22.Items(i).Text.ToLower, CStr(tmp(j))) <> 0 Then
-                                str = str & "," & CStr(i)
+                            If tmp(j) <> "" And InStr(MainForm.ListView22.Items(i).Text.ToLower, tmp(j)) <> 0 Then
+                                str = str & "," & i
                             End If
                         Next
                     Next
@@ -56,8 +56,8 @@ Recheck:
                     For i As Integer = 0 To MainForm.ListView22.Items.Count - 1
                         tmp = MainForm.TextBox27.Text.Trim.ToLower.Split("#"c)
                         For j As Integer = 0 To UBound(tmp)
-                            If CStr(tmp(j)) <> "" And InStr(MainForm.ListView22.Items(i).Text.ToLower, CStr(tmp(j))) > 0 Then
-                                str = str & "," & CStr(i)
+                            If tmp(j) <> "" And InStr(MainForm.ListView22.Items(i).Text.ToLower, tmp(j)) > 0 Then
+                                str = str & "," & i
                                 Exit For
                             End If
                         Next
@@ -88,7 +88,7 @@ Recheck:
                             ' compares as 1234.
                             If CLng(Replace(MainForm.ListView22.Items(i).SubItems(2).Text, ",", "")) = CLng(MainForm.TextBox26.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -97,7 +97,7 @@ Recheck:
                         If MainForm.ListView22.Items(i).SubItems(2).Text <> "-" And MainForm.ListView22.Items(i).SubItems(2).Text <> "" Then
                             If CLng(Replace(MainForm.ListView22.Items(i).SubItems(2).Text, ",", "")) > CLng(MainForm.TextBox26.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -106,7 +106,7 @@ Recheck:
                         If MainForm.ListView22.Items(i).SubItems(2).Text <> "-" And MainForm.ListView22.Items(i).SubItems(2).Text <> "" Then
                             If CLng(Replace(MainForm.ListView22.Items(i).SubItems(2).Text, ",", "")) < CLng(MainForm.TextBox26.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -126,7 +126,7 @@ Recheck:
                         If MainForm.ListView22.Items(i).SubItems(3).Text <> "-" And MainForm.ListView22.Items(i).SubItems(3).Text <> "" Then
                             If CLng(Replace(MainForm.ListView22.Items(i).SubItems(3).Text, ",", "")) = CLng(MainForm.TextBox20.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -135,7 +135,7 @@ Recheck:
                         If MainForm.ListView22.Items(i).SubItems(3).Text <> "-" And MainForm.ListView22.Items(i).SubItems(3).Text <> "" Then
                             If CLng(Replace(MainForm.ListView22.Items(i).SubItems(3).Text, ",", "")) > CLng(MainForm.TextBox20.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -144,7 +144,7 @@ Recheck:
                         If MainForm.ListView22.Items(i).SubItems(3).Text <> "-" And MainForm.ListView22.Items(i).SubItems(3).Text <> "" Then
                             If CLng(Replace(MainForm.ListView22.Items(i).SubItems(3).Text, ",", "")) < CLng(MainForm.TextBox20.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -163,7 +163,7 @@ Recheck:
                         If MainForm.ListView22.Items(i).SubItems(4).Text <> "-" And MainForm.ListView22.Items(i).SubItems(4).Text <> "" Then
                             If CLng(Replace(MainForm.ListView22.Items(i).SubItems(4).Text, ",", "")) = CLng(MainForm.TextBox19.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -172,7 +172,7 @@ Recheck:
                         If MainForm.ListView22.Items(i).SubItems(4).Text <> "-" And MainForm.ListView22.Items(i).SubItems(4).Text <> "" Then
                             If CLng(Replace(MainForm.ListView22.Items(i).SubItems(4).Text, ",", "")) > CLng(MainForm.TextBox19.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -181,7 +181,7 @@ Recheck:
                         If MainForm.ListView22.Items(i).SubItems(4).Text <> "-" And MainForm.ListView22.Items(i).SubItems(4).Text <> "" Then
                             If CLng(Replace(MainForm.ListView22.Items(i).SubItems(4).Text, ",", "")) < CLng(MainForm.TextBox19.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -202,7 +202,7 @@ Recheck:
                             ' allowed here.
                             If CDbl(Replace(MainForm.ListView22.Items(i).SubItems(5).Text, ",", "")) = CDbl(MainForm.TextBox18.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -211,7 +211,7 @@ Recheck:
                         If MainForm.ListView22.Items(i).SubItems(5).Text <> "-" And MainForm.ListView22.Items(i).SubItems(5).Text <> "" Then
                             If CDbl(Replace(MainForm.ListView22.Items(i).SubItems(5).Text, ",", "")) > CDbl(MainForm.TextBox18.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -220,7 +220,7 @@ Recheck:
                         If MainForm.ListView22.Items(i).SubItems(5).Text <> "-" And MainForm.ListView22.Items(i).SubItems(5).Text <> "" Then
                             If CDbl(Replace(MainForm.ListView22.Items(i).SubItems(5).Text, ",", "")) < CDbl(MainForm.TextBox18.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next

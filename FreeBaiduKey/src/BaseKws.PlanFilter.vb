@@ -24,7 +24,7 @@ Partial Module BaseKws
                             ' There is no Exit For here, so a row can be listed once per matching
                             ' word. That is harmless because it only sets Checked again.
                             If keysarr(k) <> "" And InStr(MainForm.ListView7.Items(i).Text.ToLower, keysarr(k)) Then
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         Next
                     Next
@@ -54,7 +54,7 @@ Recheck:
                         keysarr = MainForm.TextBox21.Text.Trim.ToLower.Split("#")
                         For k = 0 To UBound(keysarr)
                             If keysarr(k) <> "" And InStr(MainForm.ListView7.Items(i).Text.ToLower, keysarr(k)) > 0 Then
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                                 ' Exit For keeps each index unique. The removal below depends on
                                 ' ascending indices that appear only once.
                                 Exit For
@@ -84,7 +84,7 @@ Recheck:
                             ' 1234.
                             If CLng(Replace(MainForm.ListView7.Items(i).SubItems(1).Text, ",", "")) = CLng(MainForm.TextBox22.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -93,7 +93,7 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(1).Text <> "-" And MainForm.ListView7.Items(i).SubItems(1).Text <> "" Then
                             If CLng(Replace(MainForm.ListView7.Items(i).SubItems(1).Text, ",", "")) > CLng(MainForm.TextBox22.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -102,7 +102,7 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(1).Text <> "-" And MainForm.ListView7.Items(i).SubItems(1).Text <> "" Then
                             If CLng(Replace(MainForm.ListView7.Items(i).SubItems(1).Text, ",", "")) < CLng(MainForm.TextBox22.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -121,7 +121,7 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(2).Text <> "-" And MainForm.ListView7.Items(i).SubItems(2).Text <> "" Then
                             If CLng(Replace(MainForm.ListView7.Items(i).SubItems(2).Text, ",", "")) = CLng(MainForm.TextBox23.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -130,7 +130,7 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(2).Text <> "-" And MainForm.ListView7.Items(i).SubItems(2).Text <> "" Then
                             If CLng(Replace(MainForm.ListView7.Items(i).SubItems(2).Text, ",", "")) > CLng(MainForm.TextBox23.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -139,7 +139,7 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(2).Text <> "-" And MainForm.ListView7.Items(i).SubItems(2).Text <> "" Then
                             If CLng(Replace(MainForm.ListView7.Items(i).SubItems(2).Text, ",", "")) < CLng(MainForm.TextBox23.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -157,7 +157,7 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(3).Text <> "-" And MainForm.ListView7.Items(i).SubItems(3).Text <> "" Then
                             If CLng(Replace(MainForm.ListView7.Items(i).SubItems(3).Text, ",", "")) = CLng(MainForm.TextBox24.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -166,7 +166,7 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(3).Text <> "-" And MainForm.ListView7.Items(i).SubItems(3).Text <> "" Then
                             If CLng(Replace(MainForm.ListView7.Items(i).SubItems(3).Text, ",", "")) > CLng(MainForm.TextBox24.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -175,7 +175,7 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(3).Text <> "-" And MainForm.ListView7.Items(i).SubItems(3).Text <> "" Then
                             If CLng(Replace(MainForm.ListView7.Items(i).SubItems(3).Text, ",", "")) < CLng(MainForm.TextBox24.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -195,7 +195,7 @@ Recheck:
                             ' thresholds work. Columns 1 to 3 are compared as whole numbers.
                             If CDbl(Replace(MainForm.ListView7.Items(i).SubItems(4).Text, ",", "")) = CDbl(MainForm.TextBox25.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -204,7 +204,7 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(4).Text <> "-" And MainForm.ListView7.Items(i).SubItems(4).Text <> "" Then
                             If CDbl(Replace(MainForm.ListView7.Items(i).SubItems(4).Text, ",", "")) > CDbl(MainForm.TextBox25.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -213,7 +213,7 @@ Recheck:
                         If MainForm.ListView7.Items(i).SubItems(4).Text <> "-" And MainForm.ListView7.Items(i).SubItems(4).Text <> "" Then
                             If CDbl(Replace(MainForm.ListView7.Items(i).SubItems(4).Text, ",", "")) < CDbl(MainForm.TextBox25.Text) Then
                             Else
-                                str = str & "," & CStr(i)
+                                str = str & "," & i
                             End If
                         End If
                     Next

@@ -132,7 +132,7 @@ Partial Module BaseKws
             ' Both columns must be enabled even when both values came from today's cache;
             ' otherwise the score cell is "0".
             If MainForm.CheckBox3.Checked And MainForm.CheckBox4.Checked Then
-                zs = CDec(CLng(indexw) / CLng(baidunum) * 10000)
+                zs = CLng(indexw) / CLng(baidunum) * 10000
                 baiduxt = GetSeoZs(zs)
                 lstview.Items(pos).SubItems.Add(baiduxt)
                 lstview1.Items(pos).SubItems.Add(baiduxt)
@@ -266,7 +266,7 @@ Partial Module BaseKws
         End If
         If indexw <> "0" And indexw <> "-" And baidunum <> "0" And baidunum <> "-" Then
             If MainForm.CheckBox8.Checked And MainForm.CheckBox9.Checked Then
-                zs = CDec(CLng(indexw) / CLng(baidunum) * 10000)
+                zs = CLng(indexw) / CLng(baidunum) * 10000
                 baiduxt = GetSeoZs(zs)
                 lstview.Items(lstview.Items.Count - 1).SubItems.Add(baiduxt)
                 lstview1.Items(lstview1.Items.Count - 1).SubItems.Add(baiduxt)
@@ -409,7 +409,7 @@ Partial Module BaseKws
         End If
         If indexw <> "0" And indexw <> "-" And baidunum <> "0" And baidunum <> "-" Then
             If MainForm.CheckBox13.Checked And MainForm.CheckBox14.Checked Then
-                zs = CDec(CLng(indexw) / CLng(baidunum) * 10000)
+                zs = CLng(indexw) / CLng(baidunum) * 10000
                 baiduxt = GetSeoZs(zs)
                 If n >= 0 Then
                     lstview.Items(n).SubItems.Add(baiduxt)
