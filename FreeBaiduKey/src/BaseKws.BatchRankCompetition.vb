@@ -365,11 +365,11 @@ Partial Module BaseKws
     ''' </summary>
     Sub Duibi(ByVal kws As String)
         On Error Resume Next
-        Dim u As New seoindex.CSeo
-        Dim g As New baiduindex.GetIndex
-        Dim w As New KwsBase.CKws
-        Dim str4, str1, str2, str3 As String
-        Dim num1, num2, num3 As Integer
+        Dim seocomm As New seoindex.CSeo
+        Dim getindex As New baiduindex.GetIndex
+        Dim ckw As New KwsBase.CKws
+        Dim baidunum, kw, indexw, indexn As String
+        Dim recentnum, tgnum, homenum As Integer
         Dim i As Integer
         Dim pgs '页数
         Dim seo1 As Double
@@ -391,74 +391,74 @@ Partial Module BaseKws
                 MainForm.statuspg.Value = i + 1 '进度条
                 MainForm.status4.Text = i + 1 & "/" & MainForm.ListView19.Items.Count
 
-                str1 = MainForm.ListView19.Items(i).Text
-                str4 = u.GetBaiduS(str1)
-                If str4 = "" Then str4 = 0
+                kw = MainForm.ListView19.Items(i).Text
+                baidunum = seocomm.GetBaiduS(kw)
+                If baidunum = "" Then baidunum = 0
                 DelayBaidu()
-                str3 = g.GetData(str1, keystr, cook)
+                indexn = getindex.GetData(kw, keystr, cook)
                 ' A result of "-0" is normalised to "0-0" so that part (1) exists.
-                If str3 = "-0" Then str3 = "0-0"
-                str2 = Split(str3, "-")(1)
+                If indexn = "-0" Then indexn = "0-0"
+                indexw = Split(indexn, "-")(1)
 
                 ' Subitems are appended in column order: volume, bids, ads, home pages, recent
                 ' results, score. Reordering these lines shifts the columns.
-                MainForm.ListView19.Items(i).SubItems.Add(str4)
-                MainForm.ListView19.Items(i).SubItems.Add(str2)
+                MainForm.ListView19.Items(i).SubItems.Add(baidunum)
+                MainForm.ListView19.Items(i).SubItems.Add(indexw)
 
-                num2 = 0
-                num1 = 0
-                num3 = 0
+                tgnum = 0
+                recentnum = 0
+                homenum = 0
                 aiz = False
 
-                pgs = w.GetBaiduUrlSrc(str1, "0")
+                pgs = ckw.GetBaiduUrlSrc(kw, "0")
                 ' Index 0 of pgs is skipped. Results from news.baidu.com and URLs of 5 characters
                 ' or fewer are not counted.
                 For l = 1 To UBound(pgs)
-                    Dim url As String = w.GetBaiduUrls(pgs(l))
+                    Dim url As String = ckw.GetBaiduUrls(pgs(l))
                     If InStr(pgs(l), "news.baidu.com") = 0 And Len(url) > 5 Then
-                        Dim t As Integer = w.checktg(pgs(l))
+                        Dim t As Integer = ckw.checktg(pgs(l))
                         If t > 0 Then
                             '"推广"
-                            num2 += 1
+                            tgnum += 1
                             If t = 2 Then aiz = True
 
                         Else
                             Dim d As String
-                            d = w.GetBaiduUrlsDate(pgs(l))
+                            d = ckw.GetBaiduUrlsDate(pgs(l))
                             If d = "" Then
                                 '未包含
                             Else
                                 ' Results dated within the last 3 days count as recent.
                                 If DateDiff("d", d, DateTime.Today) <= 3 Then
-                                    num1 += 1
+                                    recentnum += 1
                                 End If
                             End If
                             '判断主页
                             If InStr(Replace(url, "http://", ""), "/") = 0 Then '主页
-                                num3 += 1
+                                homenum += 1
                             End If
                         End If
                         Application.DoEvents()
                     End If
                 Next
                 If aiz Then
-                    num2 = w.fileterad(num2)
+                    tgnum = ckw.fileterad(tgnum)
                 End If
-                MainForm.ListView19.Items(i).SubItems.Add(num2)
-                MainForm.ListView19.Items(i).SubItems.Add(num3)
-                MainForm.ListView19.Items(i).SubItems.Add(num1)
+                MainForm.ListView19.Items(i).SubItems.Add(tgnum)
+                MainForm.ListView19.Items(i).SubItems.Add(homenum)
+                MainForm.ListView19.Items(i).SubItems.Add(recentnum)
 
-                m1 = num2 / 10
-                m2 = num3 / 10
-                m3 = num1 / 10
+                m1 = tgnum / 10
+                m2 = homenum / 10
+                m3 = recentnum / 10
                 '自然流量 
-                If str2 = "0" Then str2 = 10 '竞价数 
-                If str4 = "0" Or str2 = "0" Then
+                If indexw = "0" Then indexw = 10 '竞价数 
+                If baidunum = "0" Or indexw = "0" Then
                     m5 = 0
                 Else
                     ' m5 is bids per 10,000 searches. For 50 bids and 1,000,000 searches, m5 =
                     ' 0.5, which gives seo1 = 0.8.
-                    m5 = CLng(str2) * 10000 / CLng(str4)
+                    m5 = CLng(indexw) * 10000 / CLng(baidunum)
                 End If
 
                 If m5 = 0 Then
