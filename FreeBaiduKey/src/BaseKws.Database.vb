@@ -108,11 +108,10 @@ Partial Module BaseKws
         End If
         Dim GetIndex As New baiduindex.GetIndex
         Dim seo As New seoindex.CSeo
-        Dim indexd, date1, Aa, Bb As Object
+        Dim baidunum, indexn, dayranknum, monthranknum As Object
         Dim myAdoc As OleDbCommand            '建立ADO命令
         Dim SqlStr As String
         Dim ii, myi As Integer
-        Dim myJ As Long = 1  'AdoTable内的记录数
         Dim SeoZs As Double, PMdouble As Double
 
         myAdoc = New OleDbCommand
@@ -121,7 +120,7 @@ Partial Module BaseKws
         myAdoc.Connection = myConn
 
         MainForm.statuspg.Minimum = 0
-        MainForm.statuspg.Value = myJ - 1
+        MainForm.statuspg.Value = 0
         MainForm.statuspg.Maximum = MainForm.ListView22.Items.Count
 
         ' The same index myi addresses ListView23, so both lists must hold the same keywords in
@@ -148,18 +147,18 @@ Partial Module BaseKws
                 ' Removes subitems 2 to 6 (count, month, day, score, date) and keeps the keyword
                 ' and parent. They are re-added below in the same column order, the old figures
                 ' where their box is not ticked.
-                indexd = MainForm.ListView22.Items(myi).SubItems(2).Text
-                Bb = MainForm.ListView22.Items(myi).SubItems(3).Text
-                Aa = MainForm.ListView22.Items(myi).SubItems(4).Text
+                baidunum = MainForm.ListView22.Items(myi).SubItems(2).Text
+                monthranknum = MainForm.ListView22.Items(myi).SubItems(3).Text
+                dayranknum = MainForm.ListView22.Items(myi).SubItems(4).Text
                 For ii = 0 To 4
                     MainForm.ListView22.Items(myi).SubItems.RemoveAt(2)
                     MainForm.ListView23.Items(myi).SubItems.RemoveAt(2)
                 Next
                 If MainForm.CheckBox20.Checked = True Then
                     System.Windows.Forms.Application.DoEvents()
-                    indexd = seo.GetBaiduS(mykey)
-                    MainForm.ListView22.Items(myi).SubItems.Add(indexd)
-                    MainForm.ListView23.Items(myi).SubItems.Add(indexd)
+                    baidunum = seo.GetBaiduS(mykey)
+                    MainForm.ListView22.Items(myi).SubItems.Add(baidunum)
+                    MainForm.ListView23.Items(myi).SubItems.Add(baidunum)
                     ' Date.Today is turned into text by the current culture, then slashes are
                     ' replaced with dashes.
                     SqlStr = "update keywords set baidunum = ?,adddate = '" & Replace(Date.Today, "/", "-") & "' where keys = ?"
@@ -167,34 +166,34 @@ Partial Module BaseKws
                     myAdoc.Parameters.Clear()
                     ' OLE DB binds ? placeholders by position, not by name, so parameters must be
                     ' added in the same order as the placeholders in the SQL.
-                    myAdoc.Parameters.AddWithValue("@baidunum", indexd)
+                    myAdoc.Parameters.AddWithValue("@baidunum", baidunum)
                     myAdoc.Parameters.AddWithValue("@keys", mykey)
                     myAdoc.ExecuteNonQuery()
                     myAdoc.Parameters.Clear()
                 Else
-                    MainForm.ListView22.Items(myi).SubItems.Add(indexd)
-                    MainForm.ListView23.Items(myi).SubItems.Add(indexd)
+                    MainForm.ListView22.Items(myi).SubItems.Add(baidunum)
+                    MainForm.ListView23.Items(myi).SubItems.Add(baidunum)
                 End If
                 If MainForm.CheckBox21.Checked = True Then
                     System.Windows.Forms.Application.DoEvents()
-                    date1 = GetIndex.GetData(mykey, keystr, cook)
+                    indexn = GetIndex.GetData(mykey, keystr, cook)
                     ' Carries the key from this call into the next GetData call.
                     keystr = GetIndex.RndKey
                     ' GetData returns "day-month". A result of "-0" becomes "0-0" so the day part
                     ' is "0" rather than empty, and the row is still saved.
-                    If date1 = "-0" Then date1 = "0-0"
-                    Aa = date1.split("-")(0)
-                    Bb = date1.split("-")(1)
-                    If Bb <> "" Then
-                        MainForm.ListView22.Items(myi).SubItems.Add(Bb)
-                        MainForm.ListView23.Items(myi).SubItems.Add(Bb)
+                    If indexn = "-0" Then indexn = "0-0"
+                    dayranknum = indexn.split("-")(0)
+                    monthranknum = indexn.split("-")(1)
+                    If monthranknum <> "" Then
+                        MainForm.ListView22.Items(myi).SubItems.Add(monthranknum)
+                        MainForm.ListView23.Items(myi).SubItems.Add(monthranknum)
                     Else
                         MainForm.ListView22.Items(myi).SubItems.Add("-")
                         MainForm.ListView23.Items(myi).SubItems.Add("-")
                     End If
-                    If Aa <> "" Then
-                        MainForm.ListView22.Items(myi).SubItems.Add(Aa)
-                        MainForm.ListView23.Items(myi).SubItems.Add(Aa)
+                    If dayranknum <> "" Then
+                        MainForm.ListView22.Items(myi).SubItems.Add(dayranknum)
+                        MainForm.ListView23.Items(myi).SubItems.Add(dayranknum)
 
                     Else
                         MainForm.ListView22.Items(myi).SubItems.Add("-")
@@ -202,23 +201,23 @@ Partial Module BaseKws
                     End If
                     ' The database is only written when both figures are present. Otherwise the
                     ' list shows "-".
-                    If Bb <> "" And Aa <> "" Then
+                    If monthranknum <> "" And dayranknum <> "" Then
                         SqlStr = "update keywords set monthrank = ?,dayrank = ?,adddate = '" & Replace(Date.Today, "/", "-") & "' where keys = ?"
                         myAdoc.CommandText = SqlStr
                         myAdoc.Parameters.Clear()
                         ' The order must stay monthrank, dayrank, then keys, matching the three
                         ' placeholders.
-                        myAdoc.Parameters.AddWithValue("@monthrank", Bb)
-                        myAdoc.Parameters.AddWithValue("@dayrank", Aa)
+                        myAdoc.Parameters.AddWithValue("@monthrank", monthranknum)
+                        myAdoc.Parameters.AddWithValue("@dayrank", dayranknum)
                         myAdoc.Parameters.AddWithValue("@keys", mykey)
                         myAdoc.ExecuteNonQuery()
                         myAdoc.Parameters.Clear()
                     End If
                 Else
-                    MainForm.ListView22.Items(myi).SubItems.Add(Bb)
-                    MainForm.ListView22.Items(myi).SubItems.Add(Aa)
-                    MainForm.ListView23.Items(myi).SubItems.Add(Bb)
-                    MainForm.ListView23.Items(myi).SubItems.Add(Aa)
+                    MainForm.ListView22.Items(myi).SubItems.Add(monthranknum)
+                    MainForm.ListView22.Items(myi).SubItems.Add(dayranknum)
+                    MainForm.ListView23.Items(myi).SubItems.Add(monthranknum)
+                    MainForm.ListView23.Items(myi).SubItems.Add(dayranknum)
                 End If
 
 
