@@ -276,7 +276,7 @@ Partial Module BaseKws
     Public Sub GetRelatedMore(ByVal lstview As Windows.Forms.ListView, ByVal lstview1 As Windows.Forms.ListView)
         On Error Resume Next
         Dim ckw As New KwsBase.CKws, kws, kwname As String
-        Dim u
+        Dim src
         Dim i, j As Integer
 
 Rescan:
@@ -285,8 +285,8 @@ Rescan:
             ' expanded. With "3/20", items 0 to 2 are skipped and work resumes at item 3.
             If i > (Split(MainForm.status4.Text, "/")(0) - 1) Then
                 kws = lstview.Items(i).Text.Trim.ToLower
-                u = ckw.GetBaiduSrc(kws.Trim.ToLower)
-                For j = 1 To UBound(u)
+                src = ckw.GetBaiduSrc(kws.Trim.ToLower)
+                For j = 1 To UBound(src)
                     If j = 11 Then Exit For
                     If isdoing = False Then
                         MainForm.Button1.Text = "开始挖掘"
@@ -296,7 +296,7 @@ Rescan:
                         savestate(0)
                         Exit Sub
                     End If
-                    kwname = ckw.GetBaiduKw(u(j)).Trim.ToLower
+                    kwname = ckw.GetBaiduKw(src(j)).Trim.ToLower
                     GetStatus2("", kws, i + 1, lstview)
                     If checkgo(kwname, 0) = True Then
                         If CheckInListview(kwname, lstview) = False Then
@@ -313,8 +313,8 @@ Rescan:
                     End If
                 Next
 
-                u = ckw.GetSogouSrc(kws.Trim.ToLower)
-                For j = 1 To UBound(u)
+                src = ckw.GetSogouSrc(kws.Trim.ToLower)
+                For j = 1 To UBound(src)
                     If isdoing = False Then
                         MainForm.Button1.Text = "开始挖掘"
                         MainForm.status1.Text = "已暂停"
@@ -323,7 +323,7 @@ Rescan:
                         savestate(0)
                         Exit Sub
                     End If
-                    kwname = ckw.GetSogouKw(u(j)).Trim.ToLower
+                    kwname = ckw.GetSogouKw(src(j)).Trim.ToLower
                     GetStatus2("", kws, i + 1, lstview)
                     If checkgo(kwname, 0) = True Then
                         If CheckInListview(kwname, lstview) = False Then
@@ -338,8 +338,8 @@ Rescan:
                     End If
                 Next
 
-                u = ckw.GetYoudaoSrc(kws.Trim.ToLower)
-                For j = 1 To UBound(u)
+                src = ckw.GetYoudaoSrc(kws.Trim.ToLower)
+                For j = 1 To UBound(src)
                     If isdoing = False Then
                         MainForm.Button1.Text = "开始挖掘"
                         MainForm.status1.Text = "已暂停"
@@ -348,7 +348,7 @@ Rescan:
                         savestate(0)
                         Exit Sub
                     End If
-                    kwname = ckw.GetYoudaoKw(u(j)).Trim.ToLower
+                    kwname = ckw.GetYoudaoKw(src(j)).Trim.ToLower
                     GetStatus2("", kws, i + 1, lstview)
                     If checkgo(kwname, 0) = True Then
                         If CheckInListview(kwname, lstview) = False Then
@@ -363,8 +363,8 @@ Rescan:
                     End If
                 Next
 
-                u = ckw.GetAliSugSrc(kws.Trim.ToLower)
-                For j = 1 To UBound(u)
+                src = ckw.GetAliSugSrc(kws.Trim.ToLower)
+                For j = 1 To UBound(src)
                     If isdoing = False Then
                         MainForm.Button1.Text = "开始挖掘"
                         MainForm.status1.Text = "已暂停"
@@ -373,7 +373,7 @@ Rescan:
                         savestate(0)
                         Exit Sub
                     End If
-                    kwname = ckw.GetAliSugKw(u(j)).Trim.ToLower
+                    kwname = ckw.GetAliSugKw(src(j)).Trim.ToLower
                     If checkgo(kwname, 0) = True Then
                         If CheckInListview(kwname, lstview) = False Then
                             lstview.Items.Add(kwname)
@@ -407,47 +407,47 @@ Rescan:
     ''' </summary>
     Public Sub GetRelatedMore1(ByVal lstview As Windows.Forms.ListView, ByVal lstview1 As Windows.Forms.ListView)
         On Error Resume Next
-        Dim c As Boolean
+        Dim saved As Boolean
         Dim ckw As New KwsBase.CKws, kws, kwname, kws_up As String, i As Integer
-        Dim u As Object, j As Integer, kwcc$
-        Dim k As Long
+        Dim src As Object, j As Integer, nextkws$
+        Dim limit As Long
 
         kws_up = ""
         ' A limit of 0 or non-numeric text both mean 500000 keywords per batch.
         If IsNumeric(MainForm.TextBox8.Text) Then
-            k = MainForm.TextBox8.Text
-            If k = 0 Then k = 500000
+            limit = MainForm.TextBox8.Text
+            If limit = 0 Then limit = 500000
         Else
-            k = 500000
+            limit = 500000
         End If
 
 Rescan:
         For i = 0 To lstview.Items.Count - 1
-            If k > 0 Then
-                ' This is checked before every item, so a batch ends as soon as the list holds k
-                ' keywords, even in the middle of a pass.
-                If lstview.Items.Count >= k Then
+            If limit > 0 Then
+                ' This is checked before every item, so a batch ends as soon as the list holds
+                ' limit keywords, even in the middle of a pass.
+                If lstview.Items.Count >= limit Then
                     ' The ComboBox1 index picks the export: 0 text, 1 HTML, 2 spreadsheet, 3 none.
-                    ' c only decides which completion message is shown.
+                    ' saved only decides which completion message is shown.
                     Select Case MainForm.ComboBox1.SelectedIndex
                         Case 3
-                            c = False
+                            saved = False
                         Case 0
-                            c = ExportData(lstview, "txt", 5)
+                            saved = ExportData(lstview, "txt", 5)
                         Case 1
-                            c = ExportData(lstview, "htm", 5)
+                            saved = ExportData(lstview, "htm", 5)
                         Case 2
-                            c = ExportData(lstview, "xls", 0)
+                            saved = ExportData(lstview, "xls", 0)
                     End Select
 
                     ' Implicit conversion makes this a numeric step of the batch counter: "3" + 1
                     ' gives 4.
                     MainForm.txtkw.Text = MainForm.txtkw.Text + 1
 
-                    kwcc = GetKws()
-                    If kwcc = "" Then
+                    nextkws = GetKws()
+                    If nextkws = "" Then
                         If Not MainForm.CheckBox6.Checked Then
-                            If c Then
+                            If saved Then
                                 MsgBox("查询完毕，并已自动保存！", MsgBoxStyle.Information, "提示")
                             Else
                                 MsgBox("查询完毕，未自动保存！", MsgBoxStyle.Information, "提示")
@@ -464,7 +464,7 @@ Rescan:
                         MainForm.GroupBox6.Enabled = True
                         Exit Sub
                     Else
-                        If kwcc <> "" Then lstview.Items.Clear()
+                        If nextkws <> "" Then lstview.Items.Clear()
                         MainForm.Button13.Text = "开始挖掘"
                         GetMultiKws()
                         ' kws_up is only assigned on the path above that exits, so it is always
@@ -481,8 +481,8 @@ Rescan:
             ' resumed run or a rescan skip them.
             If i > (Split(MainForm.status4.Text, "/")(0) - 1) Then
                 kws = lstview.Items(i).Text.Trim.ToLower
-                u = ckw.GetBaiduSrc(kws.Trim.ToLower)
-                For j = 1 To UBound(u)
+                src = ckw.GetBaiduSrc(kws.Trim.ToLower)
+                For j = 1 To UBound(src)
                     If j = 11 Then Exit For
                     If isdoing = False Then
                         MainForm.Button13.Text = "开始挖掘"
@@ -492,7 +492,7 @@ Rescan:
                         savestate(1)
                         Exit Sub
                     End If
-                    kwname = ckw.GetBaiduKw(u(j)).Trim.ToLower
+                    kwname = ckw.GetBaiduKw(src(j)).Trim.ToLower
                     GetStatus2("", kws, i + 1, lstview)
                     If checkgo(kwname, 1) = True Then
                         If CheckInListview(kwname, lstview) = False Then
@@ -513,23 +513,23 @@ Rescan:
         End If
         Select Case MainForm.ComboBox1.SelectedIndex
             Case 3
-                c = False
+                saved = False
             Case 2
-                c = ExportData(lstview, "xls", 0)
+                saved = ExportData(lstview, "xls", 0)
             Case 1
-                c = ExportData(lstview, "htm", 5)
+                saved = ExportData(lstview, "htm", 5)
             Case 0
-                c = ExportData(lstview, "txt", 5)
+                saved = ExportData(lstview, "txt", 5)
         End Select
 
         MainForm.txtkw.Text = MainForm.txtkw.Text + 1
 
         ' An empty result from GetKws means no seed keywords remain, so the run ends here.
         ' Otherwise the list is cleared for the next batch.
-        kwcc = GetKws()
-        If kwcc = "" Then
+        nextkws = GetKws()
+        If nextkws = "" Then
             If Not MainForm.CheckBox6.Checked Then
-                If c Then
+                If saved Then
                     MsgBox("查询完毕，并已自动保存！", MsgBoxStyle.Information, "提示")
                 Else
                     MsgBox("查询完毕，未自动保存！", MsgBoxStyle.Information, "提示")
@@ -544,7 +544,7 @@ Rescan:
             MainForm.GroupBox6.Enabled = True
             Exit Sub
         Else
-            If kwcc <> "" Then lstview.Items.Clear()
+            If nextkws <> "" Then lstview.Items.Clear()
             MainForm.Button13.Text = "开始挖掘"
             GetMultiKws()
             If MainForm.CheckBox6.Checked Then TurboShutdown(1)
