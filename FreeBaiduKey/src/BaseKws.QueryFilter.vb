@@ -11,7 +11,7 @@ Partial Module BaseKws
         On Error Resume Next
         
         Dim i As Integer
-        Dim x As String = ""
+        Dim str As String = ""
 
         ' An empty keyword box leaves the rows untouched. Operator 0 keeps rows containing any
         ' word, and operator 1 removes them.
@@ -21,26 +21,26 @@ Partial Module BaseKws
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         ' Words are separated by "#", trimmed and lowercased, and empty words are
                         ' skipped. The row text is lowercased too.
-                        Dim splitUp() As String = MainForm.TextBox35.Text.Trim.ToLower.Split("#")
-                        For j = 0 To UBound(splitUp)
-                            If splitUp(j) <> "" And InStr(MainForm.ListView33.Items(i).Text.ToLower, splitUp(j)) Then
-                                x = x & "," & i
+                        Dim keysarr() As String = MainForm.TextBox35.Text.Trim.ToLower.Split("#")
+                        For j = 0 To UBound(keysarr)
+                            If keysarr(j) <> "" And InStr(MainForm.ListView33.Items(i).Text.ToLower, keysarr(j)) Then
+                                str = str & "," & i
                             End If
                         Next
                     Next
 
-                    ' x has the form ",3,7", so element 0 is always empty and the loops start at
-                    ' 1. With no match, x is "" and the loop does not run.
-                    Dim Items = Split(x, ",")
+                    ' str has the form ",3,7", so element 0 is always empty and the loops start at
+                    ' 1. With no match, str is "" and the loop does not run.
+                    Dim kwarr = Split(str, ",")
 
                     For i = 0 To MainForm.ListView33.Items.Count - 1
                         MainForm.ListView33.Items(i).Checked = False
                     Next
-                    For i = 1 To UBound(Items)
+                    For i = 1 To UBound(kwarr)
                         ' The Checked flag is used as a temporary keep mark. Any earlier check
                         ' state was cleared just above. A row matching several words is simply
                         ' marked again.
-                        MainForm.ListView33.Items(CInt(Items(i))).Checked = True
+                        MainForm.ListView33.Items(CInt(kwarr(i))).Checked = True
                     Next
 
 ' Removing a row shifts the ones after it, so the scan restarts from row 0 after every removal.
@@ -60,19 +60,19 @@ Recheck:
                     Next
                 Case 1
                     For i = 0 To MainForm.ListView33.Items.Count - 1
-                        Dim splitUp() As String = MainForm.TextBox35.Text.Trim.ToLower.Split("#")
-                        For j = 0 To UBound(splitUp)
-                            If splitUp(j) <> "" And InStr(MainForm.ListView33.Items(i).Text.ToLower, splitUp(j)) > 0 Then
-                                x = x & "," & i
+                        Dim keysarr() As String = MainForm.TextBox35.Text.Trim.ToLower.Split("#")
+                        For j = 0 To UBound(keysarr)
+                            If keysarr(j) <> "" And InStr(MainForm.ListView33.Items(i).Text.ToLower, keysarr(j)) > 0 Then
+                                str = str & "," & i
                                 Exit For
                             End If
                         Next
                     Next
 
-                    Dim Items = Split(x, ",")
+                    Dim kwarr = Split(str, ",")
 
-                    For i = 1 To UBound(Items)
-                        MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(CInt(Items(i)) - i + 1))
+                    For i = 1 To UBound(kwarr)
+                        MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(CInt(kwarr(i)) - i + 1))
                     Next
             End Select
 
@@ -80,7 +80,7 @@ Recheck:
 
         ' The keyword indices are discarded here so the removal loop below does not apply them a
         ' second time.
-        x = ""
+        str = ""
         ' A filter runs only when its box holds a number. The operator index selects the rows to
         ' keep: 0 keeps greater, 1 keeps less, 2 keeps equal. The rest are listed for removal.
         If MainForm.TextBox34.Text <> "" And IsNumeric(MainForm.TextBox34.Text) = True Then
@@ -94,7 +94,7 @@ Recheck:
                             ' compares as 1200.
                             If CLng(Replace(MainForm.ListView33.Items(i).SubItems(2).Text, ",", "")) = CLng(MainForm.TextBox34.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -103,7 +103,7 @@ Recheck:
                         If MainForm.ListView33.Items(i).SubItems(2).Text <> "-" And MainForm.ListView33.Items(i).SubItems(2).Text <> "" Then
                             If CLng(Replace(MainForm.ListView33.Items(i).SubItems(2).Text, ",", "")) > CLng(MainForm.TextBox34.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -112,23 +112,23 @@ Recheck:
                         If MainForm.ListView33.Items(i).SubItems(2).Text <> "-" And MainForm.ListView33.Items(i).SubItems(2).Text <> "" Then
                             If CLng(Replace(MainForm.ListView33.Items(i).SubItems(2).Text, ",", "")) < CLng(MainForm.TextBox34.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
             End Select
         End If
 
-        Dim MyItems = Split(x, ",")
+        Dim arr = Split(str, ",")
 
         ' Indices were collected in ascending order, each row at most once. Every earlier removal
         ' shifts later rows up by one. For indices 2 and 5: the first pass removes row 2-1+1=2,
         ' and the second removes row 5-2+1=4, which was row 5.
-        For i = 1 To UBound(MyItems)
-            MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(CInt(MyItems(i)) - i + 1))
+        For i = 1 To UBound(arr)
+            MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(CInt(arr(i)) - i + 1))
         Next
 
-        x = ""
+        str = ""
         If MainForm.TextBox33.Text <> "" And IsNumeric(MainForm.TextBox33.Text) = True Then
             Select Case MainForm.ComboBox33.SelectedIndex
                 Case 2
@@ -136,7 +136,7 @@ Recheck:
                         If MainForm.ListView33.Items(i).SubItems(3).Text <> "-" And MainForm.ListView33.Items(i).SubItems(3).Text <> "" Then
                             If CLng(Replace(MainForm.ListView33.Items(i).SubItems(3).Text, ",", "")) = CLng(MainForm.TextBox33.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -145,7 +145,7 @@ Recheck:
                         If MainForm.ListView33.Items(i).SubItems(3).Text <> "-" And MainForm.ListView33.Items(i).SubItems(3).Text <> "" Then
                             If CLng(Replace(MainForm.ListView33.Items(i).SubItems(3).Text, ",", "")) > CLng(MainForm.TextBox33.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -154,20 +154,20 @@ Recheck:
                         If MainForm.ListView33.Items(i).SubItems(3).Text <> "-" And MainForm.ListView33.Items(i).SubItems(3).Text <> "" Then
                             If CLng(Replace(MainForm.ListView33.Items(i).SubItems(3).Text, ",", "")) < CLng(MainForm.TextBox33.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
             End Select
         End If
 
-        MyItems = Split(x, ",")
+        arr = Split(str, ",")
 
-        For i = 1 To UBound(MyItems)
-            MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(CInt(MyItems(i)) - i + 1))
+        For i = 1 To UBound(arr)
+            MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(CInt(arr(i)) - i + 1))
         Next
 
-        x = ""
+        str = ""
         If MainForm.TextBox32.Text <> "" And IsNumeric(MainForm.TextBox32.Text) = True Then
             Select Case MainForm.ComboBox32.SelectedIndex
                 Case 2
@@ -175,7 +175,7 @@ Recheck:
                         If MainForm.ListView33.Items(i).SubItems(4).Text <> "-" And MainForm.ListView33.Items(i).SubItems(4).Text <> "" Then
                             If CLng(Replace(MainForm.ListView33.Items(i).SubItems(4).Text, ",", "")) = CLng(MainForm.TextBox32.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -184,7 +184,7 @@ Recheck:
                         If MainForm.ListView33.Items(i).SubItems(4).Text <> "-" And MainForm.ListView33.Items(i).SubItems(4).Text <> "" Then
                             If CLng(Replace(MainForm.ListView33.Items(i).SubItems(4).Text, ",", "")) > CLng(MainForm.TextBox32.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -193,20 +193,20 @@ Recheck:
                         If MainForm.ListView33.Items(i).SubItems(4).Text <> "-" And MainForm.ListView33.Items(i).SubItems(4).Text <> "" Then
                             If CLng(Replace(MainForm.ListView33.Items(i).SubItems(4).Text, ",", "")) < CLng(MainForm.TextBox32.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
             End Select
         End If
 
-        MyItems = Split(x, ",")
+        arr = Split(str, ",")
 
-        For i = 1 To UBound(MyItems)
-            MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(CInt(MyItems(i)) - i + 1))
+        For i = 1 To UBound(arr)
+            MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(CInt(arr(i)) - i + 1))
         Next
 
-        x = ""
+        str = ""
         If MainForm.TextBox31.Text <> "" And IsNumeric(MainForm.TextBox31.Text) = True Then
             Select Case MainForm.ComboBox31.SelectedIndex
                 Case 2
@@ -216,7 +216,7 @@ Recheck:
                             ' The other three columns are truncated to whole numbers.
                             If CDbl(Replace(MainForm.ListView33.Items(i).SubItems(5).Text, ",", "")) = CDbl(MainForm.TextBox31.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -225,7 +225,7 @@ Recheck:
                         If MainForm.ListView33.Items(i).SubItems(5).Text <> "-" And MainForm.ListView33.Items(i).SubItems(5).Text <> "" Then
                             If CDbl(Replace(MainForm.ListView33.Items(i).SubItems(5).Text, ",", "")) > CDbl(MainForm.TextBox31.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
@@ -234,17 +234,17 @@ Recheck:
                         If MainForm.ListView33.Items(i).SubItems(5).Text <> "-" And MainForm.ListView33.Items(i).SubItems(5).Text <> "" Then
                             If CDbl(Replace(MainForm.ListView33.Items(i).SubItems(5).Text, ",", "")) < CDbl(MainForm.TextBox31.Text) Then
                             Else
-                                x = x & "," & i
+                                str = str & "," & i
                             End If
                         End If
                     Next
             End Select
         End If
 
-        MyItems = Split(x, ",")
+        arr = Split(str, ",")
 
-        For i = 1 To UBound(MyItems)
-            MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(CInt(MyItems(i)) - i + 1))
+        For i = 1 To UBound(arr)
+            MainForm.ListView33.Items.Remove(MainForm.ListView33.Items(CInt(arr(i)) - i + 1))
         Next
     End Sub
 
