@@ -542,13 +542,13 @@ Partial Module BaseKws
         End If
     End Function
     ''' <summary>
-    ''' True when str2 contains any "#"-separated entry of str1, e.g. "shoe#boot" matches "red
+    ''' True when kw contains any "#"-separated entry of words, e.g. "shoe#boot" matches "red
     ''' boots". An empty entry, as in "shoe#" or "a##b", is skipped.
     ''' </summary>
-    Public Function checkinkws(ByVal str1 As String, ByVal str2 As String) As Boolean
-        Dim arr1 = Split(str1, "#")
+    Public Function checkinkws(ByVal words As String, ByVal kw As String) As Boolean
+        Dim arr1 = Split(words, "#")
         For i = 0 To UBound(arr1)
-            If arr1(i) <> "" And InStr(str2, arr1(i)) > 0 Then
+            If arr1(i) <> "" And InStr(kw, arr1(i)) > 0 Then
                 Return True
             End If
         Next
