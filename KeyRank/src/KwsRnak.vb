@@ -307,12 +307,11 @@ Public Class KwsRnak
         Sogoustr = ""
         Dim temp1 As String = ""
         Dim Bok As Boolean
-        Dim j As Integer, i As Integer, rank1 As Integer, rank2 As Integer, m As Integer
+        Dim j As Integer, i As Integer, rank1 As Integer
         Dim info As String
         Dim strkey As String = HttpUtility.UrlEncode(vKeyword, System.Text.Encoding.GetEncoding("gb2312"))
         rank1 = 0
         For j = s To vMaxnum - 1
-            m = 10 * j
             ' Sogou takes the page number, counted from 1, not the offset.
             info = "http://www.sogou.com/web?query=" & strkey & "&page=" & j + 1
             Dim html1 As String = BaseFun.GetHttpPage(info, "gb2312")
@@ -351,7 +350,6 @@ Public Class KwsRnak
             If Bok Then
                 Return rank1
             End If
-            rank2 = 0
         Next
         If Sogoustr = "" Then
             Sogoustr = "http://www.sogou.com/web?query=" & strkey
@@ -372,12 +370,11 @@ Public Class KwsRnak
         SoSostr = ""
         Dim temp1 As String = ""
         Dim Bok As Boolean
-        Dim j As Integer, i As Integer, rank1 As Integer, rank2 As Integer, m As Integer
+        Dim j As Integer, i As Integer, rank1 As Integer
         Dim info As String
         Dim strkey As String = HttpUtility.UrlEncode(vKeyword, System.Text.Encoding.GetEncoding("gb2312"))
         rank1 = 0
         For j = s To vMaxnum - 1
-            m = 10 * j
             info = "http://www.soso.com/q?w=" & strkey & "&pg=" & j + 1
             Dim html1 As String = BaseFun.GetHttpPage(info, "gb2312")
             Dim s1 As Object = Split(html1, "><h3><a")
@@ -415,7 +412,6 @@ Public Class KwsRnak
             If Bok Then
                 Return rank1
             End If
-            rank2 = 0
         Next
         If SoSostr = "" Then
             SoSostr = "http://www.soso.com/q?w=" & strkey
@@ -436,7 +432,7 @@ Public Class KwsRnak
         Youdaostr = ""
         Dim temp1 As String = ""
         Dim Bok As Boolean
-        Dim j As Integer, i As Integer, rank1 As Integer, rank2 As Integer, m As Integer
+        Dim j As Integer, i As Integer, rank1 As Integer, m As Integer
         Dim info As String
         Dim strkey As String = HttpUtility.UrlEncode(vKeyword, System.Text.Encoding.GetEncoding("utf-8"))
         rank1 = 0
@@ -483,7 +479,6 @@ Public Class KwsRnak
             If Bok Then
                 Return rank1
             End If
-            rank2 = 0
         Next
         If Youdaostr = "" Then
             Youdaostr = "http://www.youdao.com/search?q=" & strkey
@@ -504,7 +499,7 @@ Public Class KwsRnak
         Bingstr = ""
         Dim temp1 As String = ""
         Dim Bok As Boolean
-        Dim j As Integer, i As Integer, rank1 As Integer, rank2 As Integer, m As Integer
+        Dim j As Integer, i As Integer, rank1 As Integer, m As Integer
         Dim info As String
         Dim strkey As String = HttpUtility.UrlEncode(vKeyword, System.Text.Encoding.GetEncoding("utf-8"))
         rank1 = 0
@@ -549,7 +544,6 @@ Public Class KwsRnak
             If Bok Then
                 Return rank1
             End If
-            rank2 = 0
         Next
         If Bingstr = "" Then
             Bingstr = "http://www.Bing.com/search?q=" & strkey
